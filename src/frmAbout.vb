@@ -1,0 +1,20 @@
+Option Strict Off
+Option Explicit On
+Friend Class frmAbout
+    Inherits System.Windows.Forms.Form
+	
+    Private Sub frmAbout_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Bugp(16384, "> About")
+
+		' Replaces the designer's placeholder "Version" text on each load.
+		lblVersion.Text = "Version " & GetCurrentVersion
+		
+        Bugp(16384, "< About")
+
+    End Sub
+	
+    Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
+        ' Also closes the form when it is shown modelessly.
+        Me.Close()
+    End Sub
+End Class
