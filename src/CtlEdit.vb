@@ -310,12 +310,12 @@ SetFontExit:
         pixLineStart = MarginLTRB + EditLineHeight * visLine
         pixLineEnd = pixLineStart + EditLineHeight
 
-        modLine = EditLineData(ldModLine, line)
-        If modLine And lmParLimit Then
+        modLine = EditLineData(ldFlags, line)
+        If modLine And ldFlagParLimit Then
             lineBackColor = bkgColorParLimit
-        ElseIf modLine And lmCurrent Then
+        ElseIf modLine And ldFlagParCur Then
             lineBackColor = bkgColorParCur
-        ElseIf modLine And lmInPar Then
+        ElseIf modLine And ldFlagPar Then
             lineBackColor = bkgColorPar
         Else
             lineBackColor = Color.White
@@ -1014,7 +1014,7 @@ SetFontExit:
             'bias EditLineData.ldStart at iStartLine + 1
             EditLineData(ldStart, iStartLine + 1) = charPosn + 2 'not correct for continued paragraphs
             EditLineData(ldLength, iStartLine + 1) = 0 're-measure
-            EditLineData(ldModLine, iStartLine + 1) = 0
+            EditLineData(ldFlags, iStartLine + 1) = 0
             EditLineCount = EditLineCount + 1
             If iStartLine + 2 < EditLineCount Then
                 For line = iStartLine + 2 To EditLineCount - 1
@@ -1040,7 +1040,7 @@ SetFontExit:
             ClickX = CInt(X)
             ClickY = CInt(Y)
             DoSingleClick()
-            ClickMode = CM_START
+            ClickMode = cmSingle
         End If
     End Sub
 
@@ -1052,13 +1052,13 @@ SetFontExit:
         If button = 1 Then
             ' Dragging more than 5 pixels from the press point starts a selection anchored at the
             ' caret placed on mouse down.
-            If ClickMode = CM_START _
+            If ClickMode = cmSingle _
             And (Math.Abs(X - ClickX) > 5 Or Math.Abs(Y - ClickY) > 5) Then
-                ClickMode = CM_SELECT
+                ClickMode = cmSelect
                 ClickAnchor = SelectStart
                 SpaceyColumn = -1
             End If
-            If ClickMode = CM_SELECT Then
+            If ClickMode = cmSelect Then
                 AdjustSelection(CInt(X), CInt(Y))
                 UndoClosed = True
             End If
@@ -1070,10 +1070,10 @@ SetFontExit:
         Dim shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
         Dim X As Single = eventArgs.X
         Dim Y As Single = eventArgs.Y
-        If ClickMode = CM_SELECT Then
+        If ClickMode = cmSelect Then
             UndoClosed = True
         End If
-        ClickMode = CM_NONE
+        ClickMode = cmNone
     End Sub
 
     Private Sub ctlEdit_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Click
@@ -1177,7 +1177,7 @@ SetFontExit:
             StickyColumn = -1
         End If
         ClickButton = 0
-        ClickMode = CM_NONE
+        ClickMode = cmNone
         If Not UndoName = "Typing" Then UndoClosed = True
     End Sub
     Public Sub SetupScroll()
@@ -1270,10 +1270,10 @@ SetFontExit:
         Redraw()
     End Sub
     ''' <summary>
-    ''' Scrolls the least amount needed to keep startLine visible with MARGIN_TOP lines above it, or
-    ''' endLine visible with MARGIN_BOT lines below it. With a separate endLine, the range is cut to
+    ''' Scrolls the least amount needed to keep startLine visible with MayScrollMarginUp lines above it, or
+    ''' endLine visible with MayScrollMarginDown lines below it. With a separate endLine, the range is cut to
     ''' what fits so the start stays on screen. For example, with 30 visible lines and startLine 50,
-    ''' endLine is limited to 79 - MARGIN_TOP - MARGIN_BOT.
+    ''' endLine is limited to 79 - MayScrollMarginUp - MayScrollMarginDown.
     ''' </summary>
     Private Sub MayAutoScroll(ByVal startLine As Integer, Optional ByVal endLine As Integer = -1, Optional ByVal showEndLine As Boolean = False)
         Dim rangeMax, clippedLine, topLine As Integer
@@ -1286,18 +1286,18 @@ SetFontExit:
         If endLine = -1 Or showEndLine Then
             endLine = startLine ' moving cursor or keeping selection start in view
         Else
-            rangeMax = startLine + EditVisLines - 1 - MARGIN_TOP - MARGIN_BOT
+            rangeMax = startLine + EditVisLines - 1 - MayScrollMarginUp - MayScrollMarginDown
             If endLine > rangeMax Then endLine = rangeMax
         End If
         If startLine < topLine Then
-            clippedLine = CInt(lngClip(startLine - MARGIN_TOP, scrEditV.Minimum, scrEditV.Maximum - scrEditV.LargeChange + 1))
+            clippedLine = CInt(lngClip(startLine - MayScrollMarginUp, scrEditV.Minimum, scrEditV.Maximum - scrEditV.LargeChange + 1))
             If 0 And BugSwitch Then Bug("- MayAutoScroll up: topLine " & topLine & " startLine " & startLine & " endLine " & endLine & " targetTopLine " & clippedLine)
             ' This branch only ever moves the view up.
             If clippedLine < topLine Then scrEditV.Value = clippedLine : Sleep(50)
         Else
-            ' The top line is chosen so that endLine + MARGIN_BOT is the last visible row. For
-            ' example, with 30 visible rows and endLine 40, the top becomes 40 + MARGIN_BOT - 29.
-            clippedLine = CInt(lngClip(endLine + MARGIN_BOT - EditVisLines + 1, scrEditV.Minimum, scrEditV.Maximum - scrEditV.LargeChange + 1))
+            ' The top line is chosen so that endLine + MayScrollMarginDown is the last visible row. For
+            ' example, with 30 visible rows and endLine 40, the top becomes 40 + MayScrollMarginDown - 29.
+            clippedLine = CInt(lngClip(endLine + MayScrollMarginDown - EditVisLines + 1, scrEditV.Minimum, scrEditV.Maximum - scrEditV.LargeChange + 1))
             If 0 And BugSwitch Then Bug("- MayAutoScroll down: topLine " & topLine & " startLine " & startLine & " endLine " & endLine & " targetTopLine " & clippedLine)
             If clippedLine > topLine Then scrEditV.Value = clippedLine : Sleep(50)
         End If
@@ -1333,7 +1333,7 @@ SetFontExit:
     Private Function AdjustSelection(ByVal X As Integer, ByVal Y As Integer)
         Dim charPosn, column, row, line, slopX, slopY As Integer
         ConvertEditTextPoint(X, Y, column, row, charPosn, line, slopX, slopY)
-        If ClickMode = CM_SELECT Then
+        If ClickMode = cmSelect Then
             If charPosn < ClickAnchor Then
                 If Not charPosn = SelectStart Then SetSelection(charPosn, ClickAnchor - charPosn)
             ElseIf charPosn = ClickAnchor Then

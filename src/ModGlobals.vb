@@ -106,7 +106,7 @@ Module ModGlobals
     Public FilterIdleMsec As Integer
     Public Const FILTER_IDLE_MSEC_DEFAULT = 10000
 
-    Public EditFontScale As Double
+    Public EditFontScale As Single
     Public Const DefaultEditFontScale As Short = 1
     Public EditCharWidth As Single  'fixed width, in pixels
     Public EditLineHeight As Integer    'proportional, in pixels
@@ -137,6 +137,7 @@ Module ModGlobals
     Public Const ldFlagReturn As Short = 16
     Public Const ldFlagEOF As Short = 32
     Public Const ldNumFields As Short = 4
+    Public Const ltNone As Short = 0
 
     ' Edit line selection
     Public EditTopLine As Integer
@@ -154,6 +155,8 @@ Module ModGlobals
 
     Public ClickButton As Integer
     Public ClickShift As Integer
+    Public Const fNone As Short = 0
+    Public Const fShift As Short = 1
     Public ClickX As Integer
     Public ClickY As Integer
     Public StickyColumn As Integer

@@ -494,11 +494,11 @@ Public Class RolloverControl
         drawn = TypeOf m_bmpImage(state) Is Bitmap
         ' Fallback order: the exact state image, then the checked image (only when checked), then
         ' the up image, then the placeholder below.
-        If (drawn = False And bValue = True And TypeOf m_bmpImage(SBS_CHECKED) Is Bitmap) Then
-            state = SBS_CHECKED
+        If (drawn = False And bValue = True And TypeOf m_bmpImage(bsOn) Is Bitmap) Then
+            state = bsOn
             drawn = True
-        ElseIf (drawn = False And TypeOf m_bmpImage(SBS_UP) Is Bitmap) Then
-            state = SBS_UP
+        ElseIf (drawn = False And TypeOf m_bmpImage(bsOff) Is Bitmap) Then
+            state = bsOff
             drawn = True
         End If
 
@@ -538,11 +538,11 @@ Public Class RolloverControl
         ' m_iRwIconState must be 0 to 7. A missing disabled icon borrows the checked icon, and any
         ' other missing one uses the up icon. If neither exists, no icon is drawn.
         drawn = TypeOf m_bmpIconImage(state) Is Bitmap
-        If (drawn = False And state = SBS_DISABLED And TypeOf m_bmpIconImage(SBS_CHECKED) Is Bitmap) Then
-            state = SBS_CHECKED
+        If (drawn = False And state = bsDisabled And TypeOf m_bmpIconImage(bsOn) Is Bitmap) Then
+            state = bsOn
             drawn = True
-        ElseIf (drawn = False And TypeOf m_bmpIconImage(SBS_UP) Is Bitmap) Then
-            state = SBS_UP
+        ElseIf (drawn = False And TypeOf m_bmpIconImage(bsOff) Is Bitmap) Then
+            state = bsOff
             drawn = True
         End If
 

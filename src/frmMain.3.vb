@@ -99,7 +99,7 @@ Partial Friend Class frmMain
 		' Every allocated row is reset, not just the rows used, so no stale flags survive a
 		' shorter text.
 		For l1 = 0 To EditDimLines - 1
-			For li = ldType To ldFlags
+			For li = ldAlign To ldFlags
 				EditLineData(li, l1) = ltNone
 			Next li
 		Next l1
@@ -332,7 +332,7 @@ Partial Friend Class frmMain
 			Dim sOutput As String = sLine & EOL
 
 			Select Case ParseMode
-				Case modIndent
+				Case pmFilter
 
 					Dim iLen As Integer
 
@@ -346,7 +346,7 @@ Partial Friend Class frmMain
 
 					OutputText = OutputText & sOutput
 
-				Case modJustify
+				Case pmJustify
 					If (LineCount >= JustifyFirstLine And LineCount <= JustifyLastLine) Then
 						Select Case JustifyMode
 							Case jmLeft
@@ -373,7 +373,7 @@ Partial Friend Class frmMain
 						OutputText = OutputText & sOutput
 					End If
 
-				Case modExport
+				Case pmExport
 
 					' Lines past TitleMaxLines are dropped from the export. The collected lines
 					' are emitted only when a blank line follows a title line.
@@ -423,9 +423,9 @@ Partial Friend Class frmMain
 				WSEnd = CharCount
 			ElseIf (IsPR(NextChar)) Then
 				Dim fMayBreak As Boolean = False
-				' Parsed as (FilterItems And (ParseMode = modIndent)) AndAlso MayBreakItemLine(),
+				' Parsed as (FilterItems And (ParseMode = pmFilter)) AndAlso MayBreakItemLine(),
 				' so MayBreakItemLine is only called when the first part is nonzero.
-				If FilterItems And ParseMode = modIndent AndAlso MayBreakItemLine() Then
+				If FilterItems And ParseMode = pmFilter AndAlso MayBreakItemLine() Then
 					fMayBreak = True
 				End If
 

@@ -306,7 +306,7 @@ Module modRWCommon
     Private dtLastCheck As Date = Date.Now
 
     Public Function pTab() As String
-        Return Chr$(nTab)
+        Return Chr(nTab)
     End Function
 
     Public Function pLF() As String
