@@ -43,6 +43,52 @@ Partial Friend Class frmMain
 
     End Sub
 
+    Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
+        DefaultBugGlobals()
+        GetBugSettings(My.Application.Info.Title)
+        Bugp(16384, "> frmMain_Load")
+
+        DefaultGlobals()
+        DefaultMainPanelPosition()
+        GetSettings()
+        GetExportSettings(My.Application.Info.Title)
+
+        SetupSystemInfo(RWAccStart(My.Application.Info.Title, "Settings", ResourcePath, SettingsPath, BugSwitch))
+        RwCpReturn = RWGet()
+
+        ' The demo time left at start, as GetTSSettings read it; RwTitleTS counts down from it.
+        FilterTS = TimeSpan.FromSeconds(FilterTF - RWCP_FIBO)
+        If FilterTS.TotalSeconds > 0 Then FilterXT = 0
+
+        fSplashForm = New frmSplash
+        fSplashForm.SetupAll()
+        fSplashForm.Show()
+        fSplashForm.Refresh()
+        splashLoaded = True
+
+        SetupButtonArray()
+        SetCtrlValues()
+        SetEditFont()
+        MoveMainPanel()
+        If ExportPanelLeft = -1 Then DefaultExportPanelPosition()
+        lblVersion.Text = "Version " & GetCurrentVersion()
+
+        MayOpenNewInstance(My.Application.CommandLineArgs)
+        If EditFilename = "" Then ctlEdit1.SetDefaultText()
+        UpdateFilename()
+
+        BypassChanged = 0
+        tmrPreview.Enabled = True
+        Bugp(16384, "< frmMain_Load")
+    End Sub
+
+    Private Sub frmMain_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Shown
+        If splashLoaded Then
+            fSplashForm.Close()
+            splashLoaded = False
+        End If
+    End Sub
+
     Private Sub frmMain_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
