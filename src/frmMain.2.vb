@@ -63,7 +63,7 @@ Partial Friend Class frmMain
         fSplashForm = New frmSplash
         fSplashForm.SetupAll()
         fSplashForm.Show()
-        fSplashForm.Refresh()
+        Application.DoEvents()
         splashLoaded = True
 
         SetupButtonArray()
