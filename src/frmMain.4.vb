@@ -628,6 +628,7 @@ Partial Friend Class frmMain
 
         Dim i As Integer
         For i = 0 To 11
+            rolButtons(i).Index = i
             If (i = 5) Then
                 'Apply on startup (default)
                 ButtonData(0, i) = 16

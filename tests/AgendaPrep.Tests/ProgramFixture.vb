@@ -13,6 +13,8 @@ Public Class ProgramFixture
     Public ReadOnly ProgramFolder As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
     Friend Main As frmMain
     Private uiThread As Thread
+    ''' <summary>An exception that reached the program's message loop.</summary>
+    Public Failure As Exception
 
     Public Sub New()
         If Not Home.EndsWith("AgendaPrep.Tests.home") Then Throw New InvalidOperationException("Run the tests with test.runsettings, which gives them a HOME of their own")
@@ -28,7 +30,13 @@ Public Class ProgramFixture
     ''' <summary>Shows a new main window; its Load runs the program's start.</summary>
     Public Sub Start()
         Dim shown As New ManualResetEventSlim()
+        ' As in a new process, the editor has no line table while the window is made.
+        ModGlobals.EditDimLines = 0
         uiThread = New Thread(Sub()
+                                  AddHandler Application.ThreadException, Sub(sender, e)
+                                                                              Failure = e.Exception
+                                                                              shown.Set()
+                                                                          End Sub
                                   Main = Global.AgendaPrep.My.MyProject.Forms.frmMain
                                   AddHandler Main.Shown, Sub() shown.Set()
                                   Application.Run(Main)
@@ -37,13 +45,19 @@ Public Class ProgramFixture
         uiThread.IsBackground = True
         uiThread.Start()
         If Not shown.Wait(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("The main window did not show")
+        If Failure IsNot Nothing Then Throw New InvalidOperationException("The program failed", Failure)
     End Sub
 
     ''' <summary>Closes the main window as a user does and waits for the program to end.</summary>
     Public Sub Close()
         Ui(Sub() Main.Close())
-        If Not uiThread.Join(TimeSpan.FromSeconds(30)) Then Throw New TimeoutException("The program did not end")
+        If Not Join() Then Throw New TimeoutException("The program did not end")
     End Sub
+
+    ''' <summary>Waits for the program to end; False if it still runs after 30 seconds.</summary>
+    Public Function Join() As Boolean
+        Return uiThread.Join(TimeSpan.FromSeconds(30))
+    End Function
 
     Public Sub Ui(ByVal a As Action)
         Main.Invoke(a)
@@ -92,6 +106,49 @@ Public Class ProgramFixture
     ''' <summary>The lines the program wrote to its log through RWBug and RWErr.</summary>
     Public Function LogLines() As String()
         Return File.ReadAllLines(Path.Combine(ProgramFolder, "Settings", Ui(Function() Global.AgendaPrep.My.MyProject.Application.Info.Title) & ".log"))
+    End Function
+
+    ''' <summary>Calls a control's own protected event raiser, as the window system does.</summary>
+    Public Sub Raise(ByVal c As Control, ByVal sMethod As String, ByVal e As EventArgs)
+        Ui(Sub() c.GetType().GetMethod(sMethod, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e}))
+    End Sub
+
+    ''' <summary>Clicks a button, check box or rollover button as the mouse does.</summary>
+    Public Sub Click(ByVal c As Control)
+        Raise(c, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Types text into the editor, key by key.</summary>
+    Public Sub Type(ByVal sKeys As String)
+        For Each ch As Char In sKeys
+            Raise(Main.ctlEdit1, "OnKeyPress", New KeyPressEventArgs(ch))
+        Next
+    End Sub
+
+    ''' <summary>Presses a command key (arrows, Backspace, Delete, Ctrl+letter) in the editor.</summary>
+    Public Sub Press(ByVal keyData As Keys)
+        Ui(Sub() GetType(ctlEdit).GetMethod("ProcessCmdKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Main.ctlEdit1, New Object() {New Message(), keyData}))
+    End Sub
+
+    ''' <summary>Puts text in the editor as unsaved, unfiltered typing with the caret at 1.</summary>
+    Public Sub SetText(ByVal sText As String)
+        Ui(Sub()
+               Main.ctlEdit1.SetEditText(sText)
+               ModGlobals.EditFileDirty = True
+               ModGlobals.EditFileUnfiltered = True
+           End Sub)
+    End Sub
+
+    Public Function Text() As String
+        Return Ui(Function() ModGlobals.EditText)
+    End Function
+
+    ''' <summary>Picks a file in an open dialog as a user types its name and clicks Open.</summary>
+    Public Shared Function PickFile(ByVal dialog As Form, ByVal sPath As String) As Object
+        Dim controls As List(Of Control) = dialog.Controls.Cast(Of Control)().ToList()
+        controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) And Not c.Text.Contains("(")).Text = sPath
+        controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+        Return Nothing
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
