@@ -599,8 +599,12 @@ SetFontExit:
         Dim bHandled As Boolean
         Select Case keyData
             Case System.Windows.Forms.Keys.Left, System.Windows.Forms.Keys.Right, _
-                System.Windows.Forms.Keys.Up, System.Windows.Forms.Keys.Down
-                MayProcessHotKeyDown(keyData, 0, 0)
+                System.Windows.Forms.Keys.Up, System.Windows.Forms.Keys.Down, _
+                System.Windows.Forms.Keys.Left Or System.Windows.Forms.Keys.Shift, System.Windows.Forms.Keys.Right Or System.Windows.Forms.Keys.Shift, _
+                System.Windows.Forms.Keys.Up Or System.Windows.Forms.Keys.Shift, System.Windows.Forms.Keys.Down Or System.Windows.Forms.Keys.Shift
+                ' Shift extends the selection; ClickShift holds it as ctlEdit_KeyDown does.
+                ClickShift = CShort((keyData And System.Windows.Forms.Keys.Shift) = System.Windows.Forms.Keys.Shift)
+                MayProcessHotKeyDown(keyData And Not System.Windows.Forms.Keys.Shift, 0, 0)
                 bHandled = True
             Case System.Windows.Forms.Keys.Back, System.Windows.Forms.Keys.Delete
                 MayProcessHotKeyDown(keyData, 0, 0)

@@ -1,0 +1,111 @@
+''' <summary>Jobs 2, 3 and 4: editing with keys and mouse, the Edit menu, New and Close.</summary>
+<Collection("Program")>
+Public Class EditTests
+    Private ReadOnly p As ProgramFixture
+
+    Public Sub New(ByVal fixture As ProgramFixture)
+        p = fixture
+    End Sub
+
+    Private Function Selection() As Tuple(Of Integer, Integer)
+        Return p.Ui(Function() Tuple.Create(ModGlobals.SelectStart, ModGlobals.SelectLength))
+    End Function
+
+    ''' <summary>Mouse event arguments for the left button over a column and line of the editor.</summary>
+    Private Function At(ByVal column As Integer, ByVal line As Integer, Optional ByVal delta As Integer = 0) As MouseEventArgs
+        Return p.Ui(Function() New MouseEventArgs(MouseButtons.Left, 1,
+            CInt(ModGlobals.MarginLTRB + column * ModGlobals.EditCharWidth + 1),
+            ModGlobals.MarginLTRB + line * ModGlobals.EditLineHeight + ModGlobals.EditLineHeight \ 2, delta))
+    End Function
+
+    <Fact>
+    Public Sub KeysTypeEnterDeleteAndShiftArrowsSelect()
+        p.SetText("")
+        p.Type("Hello" & vbCr & "World")
+        Assert.Equal("Hello" & vbCrLf & "World", p.Text())
+        p.Press(Keys.Back)
+        p.Press(Keys.Left)
+        p.Press(Keys.Left)
+        p.Press(Keys.Delete)
+        Assert.Equal("Hello" & vbCrLf & "Wol", p.Text())
+        p.Press(Keys.Up)
+        p.Press(Keys.Right Or Keys.Shift)
+        p.Press(Keys.Right Or Keys.Shift)
+        Assert.Equal(Tuple.Create(3, 2), Selection())
+        p.Type("LL")
+        Assert.Equal("HeLLo" & vbCrLf & "Wol", p.Text())
+        p.Press(Keys.Left)
+        Assert.Equal(Tuple.Create(4, 0), Selection())
+        ' the two lines are recoloured as one paragraph holding the caret
+        Threading.Thread.Sleep(300)
+        Dim iFlags As Integer = ModGlobals.ldFlagPar Or ModGlobals.ldFlagParCur
+        Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 0) And iFlags))
+        Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 1) And iFlags))
+    End Sub
+
+    <Fact>
+    Public Sub MouseClickDragAndDoubleClickPlaceAndSelect()
+        p.SetText("alpha beta" & vbCrLf & "gamma delta")
+        p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(6, 1))
+        p.Raise(p.Main.ctlEdit1, "OnMouseUp", At(6, 1))
+        Assert.Equal(Tuple.Create(19, 0), Selection())
+        p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(0, 0))
+        p.Raise(p.Main.ctlEdit1, "OnMouseMove", At(5, 0))
+        p.Raise(p.Main.ctlEdit1, "OnMouseUp", At(5, 0))
+        Assert.Equal(Tuple.Create(1, 5), Selection())
+        p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(8, 0))
+        p.Raise(p.Main.ctlEdit1, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(Tuple.Create(7, 4), Selection())
+    End Sub
+
+    <Fact>
+    Public Sub WheelAndScrollBarMoveTheTopLine()
+        p.SetText(String.Join(vbCrLf, Enumerable.Range(1, 100).Select(Function(i) "line " & i)))
+        p.Raise(p.Main.ctlEdit1, "OnMouseWheel", At(0, 0, -120))
+        Assert.Equal(3, p.Ui(Function() ModGlobals.EditTopLine))
+        p.Raise(p.Main.ctlEdit1.scrEditV, "OnScroll", New ScrollEventArgs(ScrollEventType.EndScroll, 10))
+        p.Ui(Sub() p.Main.ctlEdit1.scrEditV.Value = 10)
+        Assert.Equal(10, p.Ui(Function() ModGlobals.EditTopLine))
+        p.Raise(p.Main.ctlEdit1, "OnMouseWheel", At(0, 0, 120))
+        Assert.Equal(7, p.Ui(Function() ModGlobals.EditTopLine))
+    End Sub
+
+    <Fact>
+    Public Sub EditMenuCutCopyPasteSelectAllAndUndoThatTogglesToRedo()
+        p.SetText("one two")
+        p.Ui(Sub() p.Main.mnuEditSelectAll.PerformClick())
+        Assert.Equal(Tuple.Create(1, 7), Selection())
+        p.Ui(Sub() p.Main.mnuEditCopy.PerformClick())
+        Assert.Equal("one two", p.Ui(Function() Clipboard.GetText()))
+        p.Ui(Sub() p.Main.mnuEditCut.PerformClick())
+        Assert.Equal("", p.Text())
+        p.Ui(Sub() p.Main.mnuEditUndo.PerformClick())
+        Assert.Equal("one two", p.Text())
+        Assert.Equal("Redo Cut", p.Ui(Function() p.Main.mnuEditUndo.Text))
+        p.Press(Keys.Z Or Keys.Control)
+        Assert.Equal("", p.Text())
+        Assert.Equal("Undo Cut", p.Ui(Function() p.Main.mnuEditUndo.Text))
+        p.Ui(Sub() p.Main.mnuEditPaste.PerformClick())
+        p.Press(Keys.V Or Keys.Control)
+        Assert.Equal("one twoone two", p.Text())
+        p.Press(Keys.A Or Keys.Control)
+        p.Press(Keys.X Or Keys.Control)
+        Assert.Equal("", p.Text())
+    End Sub
+
+    <Fact>
+    Public Sub NewAndCloseClearTheTextAndFileName()
+        p.SetText("some agenda")
+        p.Ui(Sub() ModGlobals.EditFilename = "/tmp/agenda.txt")
+        p.Ui(Sub() p.Main.mnuFileClose.PerformClick())
+        Assert.Equal("", p.Text())
+        Assert.Equal("", p.Ui(Function() ModGlobals.EditFilename))
+        Assert.Equal("Edit Text", p.Ui(Function() p.Main.lblFilename.Text))
+        p.SetText("more")
+        p.Press(Keys.N Or Keys.Control)
+        Assert.Equal("", p.Text())
+        p.SetText("more")
+        p.Click(p.Main.rolNew)
+        Assert.Equal("", p.Text())
+    End Sub
+End Class
