@@ -97,6 +97,12 @@ Public Class ProgramFixture
                                   End Function))
     End Function
 
+    ''' <summary>Closes a modal window with the given result.</summary>
+    Public Shared Function Answer(ByVal f As Form, ByVal reply As DialogResult) As Object
+        f.DialogResult = reply
+        Return Nothing
+    End Function
+
     Private Shared Function BoxText(ByVal f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         If field Is Nothing Then Return f.Text

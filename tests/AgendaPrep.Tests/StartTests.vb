@@ -39,10 +39,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub ExitSavesTheSettingsAndTheNextStartReadsThemBack()
-        p.Ui(Sub()
-                 p.Main.txtTitleCharPerLine.Text = "40"
-                 p.Main.chkFilterSpaces.Checked = False
-             End Sub)
+        p.Ui(Sub() p.Main.txtTitleCharPerLine.Text = "40")
+        p.Click(p.Main.chkFilterSpaces)
         p.Click(p.Main.rolSizeUp)
         p.Ui(Sub() p.Main.mnuFileExit.PerformClick())
         Assert.True(p.Join())
@@ -52,10 +50,8 @@ Public Class StartTests
         Assert.Equal("40", p.Ui(Function() p.Main.txtTitleCharPerLine.Text))
         Assert.False(p.Ui(Function() p.Main.chkFilterSpaces.Checked))
         Assert.Equal("Lucida Console 11", p.Ui(Function() p.Main.lblEditFontName.Text))
-        p.Ui(Sub()
-                 p.Main.txtTitleCharPerLine.Text = "55"
-                 p.Main.chkFilterSpaces.Checked = True
-             End Sub)
+        p.Ui(Sub() p.Main.txtTitleCharPerLine.Text = "55")
+        p.Click(p.Main.chkFilterSpaces)
         p.Click(p.Main.rolReset)
     End Sub
 End Class
