@@ -23,11 +23,6 @@ Public Class FilterTests
         Return p.Text()
     End Function
 
-    ''' <summary>Clicks a filter option's check box, as the user does, until it is on or off.</summary>
-    Private Sub SetOption(ByVal box As CheckBox, ByVal bOn As Boolean)
-        If p.Ui(Function() box.Checked) <> bOn Then p.Click(box)
-    End Sub
-
     <Fact>
     Public Sub ApplyJoinsLinesDropsSpacesAndAutoFilterRunsAfterIdleTime()
         Assert.Equal("Agenda for the meeting of the board" & vbCrLf & vbCrLf & "Second title",
@@ -49,22 +44,22 @@ Public Class FilterTests
     Public Sub ItemsBreakOutWithAHangingIndentOnTheirWrappedLines()
         Filtered("Agenda" & vbCrLf & "1. Call to order of the regular meeting of the board of directors for the year" & vbCrLf & "A. Budget review")
         Assert.Equal({"Agenda", "", "1. Call to order of the regular meeting of the board of ", "   directors for the year", "", "A. Budget review"}, Lines())
-        SetOption(p.Main.chkFilterHangingItems, False)
+        p.SetChecked(p.Main.chkFilterHangingItems, False)
         Assert.Equal({"Agenda", "", "1. Call to order of the regular meeting of the board of ", "directors for the year", "", "A. Budget review"}, Lines())
-        SetOption(p.Main.chkFilterHangingItems, True)
-        SetOption(p.Main.chkFilterItems, False)
+        p.SetChecked(p.Main.chkFilterHangingItems, True)
+        p.SetChecked(p.Main.chkFilterItems, False)
         Assert.False(p.Ui(Function() p.Main.chkFilterHangingItems.Visible))
         Assert.Equal("Agenda 1. Call to order", Filtered("Agenda" & vbCrLf & "1. Call to order"))
-        SetOption(p.Main.chkFilterItems, True)
+        p.SetChecked(p.Main.chkFilterItems, True)
     End Sub
 
     <Fact>
     Public Sub ReturnsAreKeptWhenTheirOptionIsOff()
-        SetOption(p.Main.chkFilterReturns, False)
+        p.SetChecked(p.Main.chkFilterReturns, False)
         Try
             Assert.Equal("Agenda for the" & vbCrLf & "meeting", Filtered("Agenda for the" & vbCrLf & "meeting"))
         Finally
-            SetOption(p.Main.chkFilterReturns, True)
+            p.SetChecked(p.Main.chkFilterReturns, True)
         End Try
         Assert.Equal("Agenda for the meeting", Filtered("Agenda for the" & vbCrLf & "meeting"))
     End Sub

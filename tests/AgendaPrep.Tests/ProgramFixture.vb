@@ -68,24 +68,34 @@ Public Class ProgramFixture
     End Function
 
     ''' <summary>
-    ''' Runs an action that opens a modal window, hands that window to answer on the UI thread,
-    ''' waits for the action to end and returns what answer returned.
+    ''' Runs an action that opens modal windows one after another, hands each to its answer on the
+    ''' UI thread, waits for the action to end and returns what the answers returned.
     ''' </summary>
-    Public Function Modal(ByVal action As Action, ByVal answer As Func(Of Form, Object)) As Object
+    Public Function Modals(ByVal action As Action, ByVal ParamArray answers() As Func(Of Form, Object)) As List(Of Object)
         Dim before As List(Of Form) = Ui(Function() Application.OpenForms.Cast(Of Form)().ToList())
         Dim running As IAsyncResult = Main.BeginInvoke(action)
-        Dim dialog As Form = Nothing
-        Dim limit As Date = Date.Now.AddSeconds(30)
-        While dialog Is Nothing
-            If running.IsCompleted Then Throw New InvalidOperationException("No modal window opened")
-            If Date.Now > limit Then Throw New TimeoutException("No modal window opened")
-            Thread.Sleep(50)
-            dialog = Ui(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible And Not before.Contains(f)))
-        End While
-        Dim result As Object = Ui(Function() answer(dialog))
+        Dim results As New List(Of Object)
+        For Each answer As Func(Of Form, Object) In answers
+            Dim dialog As Form = Nothing
+            Dim limit As Date = Date.Now.AddSeconds(30)
+            While dialog Is Nothing
+                If running.IsCompleted Then Main.EndInvoke(running) : Throw New InvalidOperationException("No modal window opened")
+                If Date.Now > limit Then Throw New TimeoutException("No modal window opened")
+                Thread.Sleep(50)
+                dialog = Ui(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible And f.Modal And Not before.Contains(f)))
+            End While
+            results.Add(Ui(Function() answer(dialog)))
+            While Ui(Function() dialog.Visible And Not dialog.IsDisposed) And Date.Now < limit
+                Thread.Sleep(50)
+            End While
+        Next
         If Not running.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(30)) Then Throw New TimeoutException("The action did not end")
         Main.EndInvoke(running)
-        Return result
+        Return results
+    End Function
+
+    Public Function Modal(ByVal action As Action, ByVal answer As Func(Of Form, Object)) As Object
+        Return Modals(action, answer)(0)
     End Function
 
     ''' <summary>Runs an action that shows a message box, answers it and returns its text.</summary>
@@ -103,7 +113,7 @@ Public Class ProgramFixture
         Return Nothing
     End Function
 
-    Private Shared Function BoxText(ByVal f As Form) As String
+    Public Shared Function BoxText(ByVal f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         If field Is Nothing Then Return f.Text
         Return CStr(field.GetValue(f))
@@ -122,6 +132,11 @@ Public Class ProgramFixture
     ''' <summary>Clicks a button, check box or rollover button as the mouse does.</summary>
     Public Sub Click(ByVal c As Control)
         Raise(c, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Clicks a check box, as the user does, until it is on or off.</summary>
+    Public Sub SetChecked(ByVal box As CheckBox, ByVal bOn As Boolean)
+        If Ui(Function() box.Checked) <> bOn Then Click(box)
     End Sub
 
     ''' <summary>Types text into the editor, key by key.</summary>

@@ -40,7 +40,7 @@ Public Class StartTests
     <Fact>
     Public Sub ExitSavesTheSettingsAndTheNextStartReadsThemBack()
         p.Ui(Sub() p.Main.txtTitleCharPerLine.Text = "40")
-        p.Click(p.Main.chkFilterSpaces)
+        p.SetChecked(p.Main.chkFilterSpaces, False)
         p.Click(p.Main.rolSizeUp)
         p.Ui(Sub() p.Main.mnuFileExit.PerformClick())
         Assert.True(p.Join())
@@ -51,7 +51,7 @@ Public Class StartTests
         Assert.False(p.Ui(Function() p.Main.chkFilterSpaces.Checked))
         Assert.Equal("Lucida Console 11", p.Ui(Function() p.Main.lblEditFontName.Text))
         p.Ui(Sub() p.Main.txtTitleCharPerLine.Text = "55")
-        p.Click(p.Main.chkFilterSpaces)
+        p.SetChecked(p.Main.chkFilterSpaces, True)
         p.Click(p.Main.rolReset)
     End Sub
 End Class
