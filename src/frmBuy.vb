@@ -65,8 +65,9 @@ Friend Class frmBuy
             txtEmail.Text = ""
             iResult = 1
 
-            ' Hidden, not closed, so iResult and the s* fields stay readable.
-            Me.Hide()
+            ' Closing a modal form ends ShowDialog without disposing it, so iResult and the s*
+            ' fields stay readable. (Under Mono, a modal form ended by Hide leaves its owner disabled.)
+            Me.Close()
         End If
 
 
@@ -81,7 +82,7 @@ Friend Class frmBuy
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         iResult = 2
-        Me.Hide()
+        Me.Close()
     End Sub
 
 

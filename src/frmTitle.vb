@@ -105,7 +105,7 @@ Private Sub DoCancel()
 	End If
 	
 	iResult = 2
-	Me.Hide()
+	Me.Close()
 
 End Sub
 

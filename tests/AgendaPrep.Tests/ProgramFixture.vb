@@ -30,8 +30,14 @@ Public Class ProgramFixture
     ''' <summary>Shows a new main window; its Load runs the program's start.</summary>
     Public Sub Start()
         Dim shown As New ManualResetEventSlim()
-        ' As in a new process, the editor has no line table while the window is made.
+        ' What a new process starts with: no editor line table while the window is made, the
+        ' demo clock starting now with no time shown yet, and no expiry or activation under way.
         ModGlobals.EditDimLines = 0
+        modRWCommon.dtAppStart = Date.Now
+        ModGlobals.FilterDT = ""
+        ModGlobals.FilterXT = 1
+        ModGlobals.FilterXA = 0
+        modRWCommon.RwCpSet = 0
         uiThread = New Thread(Sub()
                                   AddHandler Application.ThreadException, Sub(sender, e)
                                                                               Failure = e.Exception
@@ -79,19 +85,23 @@ Public Class ProgramFixture
             Dim dialog As Form = Nothing
             Dim limit As Date = Date.Now.AddSeconds(30)
             While dialog Is Nothing
-                If running.IsCompleted Then Main.EndInvoke(running) : Throw New InvalidOperationException("No modal window opened")
                 If Date.Now > limit Then Throw New TimeoutException("No modal window opened")
                 Thread.Sleep(50)
-                dialog = Ui(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible And f.Modal And Not before.Contains(f)))
+                dialog = TopModal(before)
             End While
             results.Add(Ui(Function() answer(dialog)))
-            While Ui(Function() dialog.Visible And Not dialog.IsDisposed) And Date.Now < limit
+            ' the answer closed its window, or opened another one over it
+            While TopModal(before) Is dialog And Date.Now < limit
                 Thread.Sleep(50)
             End While
         Next
         If Not running.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(30)) Then Throw New TimeoutException("The action did not end")
         Main.EndInvoke(running)
         Return results
+    End Function
+
+    Private Function TopModal(ByVal before As List(Of Form)) As Form
+        Return Ui(Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible And f.Modal And Not before.Contains(f)))
     End Function
 
     Public Function Modal(ByVal action As Action, ByVal answer As Func(Of Form, Object)) As Object
@@ -105,6 +115,12 @@ Public Class ProgramFixture
                                       f.DialogResult = reply
                                       Return sText
                                   End Function))
+    End Function
+
+    ''' <summary>Clicks a button of a modal window once the answer has returned, for a click that opens another.</summary>
+    Public Shared Function Later(ByVal button As Button) As Object
+        button.BeginInvoke(New Action(AddressOf button.PerformClick))
+        Return Nothing
     End Function
 
     ''' <summary>Closes a modal window with the given result.</summary>
