@@ -58,6 +58,7 @@ Friend Class frmExport
     Private Sub frmExport_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         rolPrev.RwPath = ResourcePath & "\Menu\" & "L"
         rolNext.RwPath = ResourcePath & "\Menu\" & "L"
+        SetPreviousNextEnables()
 
     End Sub
 

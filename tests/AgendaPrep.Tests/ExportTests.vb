@@ -163,4 +163,74 @@ Public Class ExportTests
         p.SetChecked(Export.chkUseInputName, True)
         CloseExport()
     End Sub
+
+    <Fact>
+    Public Sub OutOfRangeValuesAreHeldToTheirLimits()
+        OpenExport(Path.Combine(ProgramFixture.Home, "limits"), "Title")
+        p.Ui(Sub()
+                 Export.txtSlateFontSize.Text = "500"
+                 Export.txtBackdropOpacity.Text = "150"
+                 Export.txtSlateXOrigin.Text = "-20"
+                 Export.txtSlateYSpacing.Text = "5"
+                 Export.txtAddPreviewCount.Text = "99"
+             End Sub)
+        CloseExport()
+        Assert.Equal({300.0F, 0.0F, 0.2F}, p.Ui(Function() {ModExport.ExportFontSize, ModExport.ExportXOrigin, ModExport.ExportYSpacing}))
+        Assert.Equal({100, 50}, p.Ui(Function() {ModExport.ExportTextBackdropOpacity, ModExport.ExportAddPreviewCount}))
+        p.Click(p.Main.rolExport)
+        p.Ui(Sub()
+                 Export.txtSlateFontSize.Text = "1"
+                 Export.txtBackdropOpacity.Text = "0"
+                 Export.txtSlateXOrigin.Text = "10"
+                 Export.txtSlateYSpacing.Text = "75"
+                 Export.txtAddPreviewCount.Text = "many"
+             End Sub)
+        CloseExport()
+        Assert.Equal({3.0F, 0.1F, 0.75F}, p.Ui(Function() {ModExport.ExportFontSize, ModExport.ExportXOrigin, ModExport.ExportYSpacing}))
+        Assert.Equal(10, p.Ui(Function() ModExport.ExportAddPreviewCount))
+        p.Click(p.Main.rolExport)
+        p.Ui(Sub() Export.txtSlateFontSize.Text = "16")
+        CloseExport()
+    End Sub
+
+    <Fact>
+    Public Sub ExportNamesFollowTheInputFileThePreviewTextAndTheResolution()
+        Dim sFolder As String = Path.Combine(ProgramFixture.Home, "names")
+        OpenExport(sFolder, "Opening Remarks" & vbCrLf & vbCrLf & "Budget")
+        p.Ui(Sub() ModGlobals.EditFilename = Path.Combine(ProgramFixture.Home, "board.txt"))
+        p.SetChecked(Export.chkUseInputName, True)
+        p.SetChecked(Export.chkAddPreview, True)
+        p.SetChecked(Export.chkWidescreen, True)
+        p.Ui(Sub() Export.txtAddPreviewCount.Text = "8")
+        p.Box(Sub() p.Click(Export.btnExport))
+        Dim sExportPath As String = Directory.GetDirectories(sFolder).Single()
+        Assert.Matches("^board \d{4} \d{4} \d{6} 480i Widescreen$", Path.GetFileName(sExportPath))
+        Assert.Equal("001 Opening.png", Path.GetFileName(Directory.GetFiles(sExportPath).Single()))
+        Directory.Delete(sExportPath, True)
+        p.Ui(Sub() Export.cmbResolution.SelectedIndex = 2)
+        p.Box(Sub() p.Click(Export.btnExport))
+        sExportPath = Directory.GetDirectories(sFolder).Single()
+        Assert.Matches("^board \d{4} \d{4} \d{6} 1080i$", Path.GetFileName(sExportPath))
+        Using png As New Bitmap(Directory.GetFiles(sExportPath).Single())
+            Assert.Equal(New Size(1920, 1080), png.Size)
+        End Using
+        p.Ui(Sub() Export.cmbResolution.SelectedIndex = 0)
+        p.SetChecked(Export.chkWidescreen, False)
+        p.SetChecked(Export.chkAddPreview, False)
+        CloseExport()
+    End Sub
+
+    <Fact>
+    Public Sub PreviousAndNextInTheExportWindowMoveThePreviewToTheOtherTitle()
+        OpenExport(Path.Combine(ProgramFixture.Home, "titles"), "Opening Remarks" & vbCrLf & vbCrLf & "Budget")
+        Dim first As Long = Preview()
+        Assert.Equal(1, p.Ui(Function() Export.rolPrev.Disabled))
+        p.Click(Export.rolNext)
+        Assert.Equal(20, p.Ui(Function() ModGlobals.SelectStart))
+        Assert.NotEqual(first, Preview())
+        Assert.Equal({0, 1}, p.Ui(Function() {Export.rolPrev.Disabled, Export.rolNext.Disabled}))
+        p.Click(Export.rolPrev)
+        Assert.Equal(first, Preview())
+        CloseExport()
+    End Sub
 End Class
