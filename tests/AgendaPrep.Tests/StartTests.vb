@@ -54,4 +54,49 @@ Public Class StartTests
         p.SetChecked(p.Main.chkFilterSpaces, True)
         p.Click(p.Main.rolReset)
     End Sub
+
+    ''' <summary>Stores the demo clock in the registry and the two Title.txt files; Nothing leaves one out.</summary>
+    Private Sub StoreClock(ByVal sRegistry As String, ByVal sTitle As String, ByVal sFont As String)
+        Try
+            Interaction.DeleteSetting("AgendaPrep", "Settings", "FilterTF")
+            Interaction.DeleteSetting("AgendaPrep", "Settings", "FilterTN")
+        Catch ex As ArgumentException
+        End Try
+        If sRegistry IsNot Nothing Then
+            Interaction.SaveSetting("AgendaPrep", "Settings", "FilterTF", sRegistry.Split(" "c)(0))
+            Interaction.SaveSetting("AgendaPrep", "Settings", "FilterTN", sRegistry.Split(" "c)(1))
+        End If
+        File.WriteAllText(Path.Combine(p.ProgramFolder, "Resource", "Title.txt"), sTitle)
+        Dim sFontFile As String = Path.Combine(p.ProgramFolder, "Resource", "Font", "Title.txt")
+        File.Delete(sFontFile)
+        If sFont IsNot Nothing Then File.WriteAllText(sFontFile, sFont)
+    End Sub
+
+    <Fact>
+    Public Sub DemoClockIsTakenOnlyWhenItsThreeCopiesAgreeOrOnAFirstRun()
+        ' 4912 -6489 is 3000 seconds; 1912 (RWCP_FIBO) is no time left
+        Dim cases As New List(Of Tuple(Of String, String, String, Integer)) From {
+            Tuple.Create("4912 -6489", "4912 -6489", "4912 -6489", 4912),
+            Tuple.Create(CStr(Nothing), "4912 -6489", CStr(Nothing), 4912),
+            Tuple.Create("5000 -6401", "4912 -6489", "4912 -6489", 1912),
+            Tuple.Create("4912 -6400", "4912 -6400", "4912 -6400", 1912),
+            Tuple.Create("4912 -6489", "4912 -6489", CStr(Nothing), 1912),
+            Tuple.Create(CStr(Nothing), "4912 -6489", "4912 -6489", 1912),
+            Tuple.Create(CStr(Nothing), "four thousand", CStr(Nothing), 1912)}
+        p.Ui(Sub()
+                 Dim iTF As Integer = ModGlobals.FilterTF
+                 Dim iTN As Integer = ModGlobals.FilterTN
+                 Try
+                     For Each c As Tuple(Of String, String, String, Integer) In cases
+                         StoreClock(c.Item1, c.Item2, c.Item3)
+                         modRWCommon.GetTSSettings()
+                         Assert.True(c.Item4 = ModGlobals.FilterTF, String.Join(" | ", c.Item1, c.Item2, c.Item3) & " gave " & ModGlobals.FilterTF)
+                     Next
+                 Finally
+                     ModGlobals.FilterTF = iTF
+                     ModGlobals.FilterTN = iTN
+                     modRWCommon.SaveTSSettings()
+                 End Try
+             End Sub)
+    End Sub
 End Class
