@@ -37,8 +37,8 @@ Public Class EditTests
         p.Press(Keys.Left)
         Assert.Equal(Tuple.Create(4, 0), Selection())
         ' the two lines are recoloured as one paragraph holding the caret
-        Threading.Thread.Sleep(300)
         Dim iFlags As Integer = ModGlobals.ldFlagPar Or ModGlobals.ldFlagParCur
+        p.WaitFor(Function() ModGlobals.ParseValid)
         Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 0) And iFlags))
         Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 1) And iFlags))
     End Sub

@@ -33,8 +33,7 @@ Public Class FilterTests
             p.Ui(Sub() ModGlobals.FilterIdleMsec = 300)
             p.SetText("")
             p.Type("Call   to order")
-            Threading.Thread.Sleep(1500)
-            Assert.Equal("Call to order", p.Text())
+            Assert.True(p.WaitFor(Function() ModGlobals.EditText = "Call to order"), p.Text())
         Finally
             p.Ui(Sub() ModGlobals.FilterIdleMsec = iIdle)
         End Try

@@ -82,8 +82,7 @@ Public Class LicenceTests
         p.Start()
         Assert.Equal(-1, p.Ui(Function() modRWCommon.RwCpReturn))
         Assert.Equal("** Demo Mode **" & vbCrLf & "For Activation, email support@vendor.example", p.Ui(Function() ModGlobals.fSplashForm.lblRegEmail.Text))
-        Threading.Thread.Sleep(300)
-        Assert.Contains("DEMO MODE", p.Ui(Function() p.Main.Text))
+        Assert.True(p.WaitFor(Function() p.Main.Text.Contains("DEMO MODE")), p.Main.Text)
     End Sub
 
     <Fact>

@@ -145,6 +145,16 @@ Public Class ProgramFixture
         Ui(Sub() c.GetType().GetMethod(sMethod, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e}))
     End Sub
 
+    ''' <summary>Waits up to ten seconds for the program's timer to bring a condition about.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim limit As Date = Date.Now.AddSeconds(10)
+        While Not Ui(condition)
+            If Date.Now > limit Then Return False
+            Thread.Sleep(50)
+        End While
+        Return True
+    End Function
+
     ''' <summary>Clicks a button, check box or rollover button as the mouse does.</summary>
     Public Sub Click(ByVal c As Control)
         Raise(c, "OnClick", EventArgs.Empty)

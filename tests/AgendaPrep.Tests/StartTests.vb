@@ -14,7 +14,7 @@ Public Class StartTests
     Public Sub StartShowsSplashThenEditorWithDefaultTextAndDemoCountdown()
         p.Close()
         p.Start()
-        Threading.Thread.Sleep(300)
+        p.WaitFor(Function() p.Main.Text.Contains("remaining"))
         Assert.False(p.Ui(Function() ModGlobals.splashLoaded))
         Assert.True(p.Ui(Function() ModGlobals.fSplashForm.IsDisposed))
         Assert.Equal("Demo period is 60 minutes total, no File Save,", p.Ui(Function() ModGlobals.fSplashForm.lblRegName.Text))
