@@ -65,12 +65,20 @@ Public Class ProgramFixture
         Return uiThread.Join(TimeSpan.FromSeconds(30))
     End Function
 
+    ''' <summary>Runs code on the program's UI thread, failing on an exception its timer or events raised.</summary>
     Public Sub Ui(ByVal a As Action)
         Main.Invoke(a)
+        If Failure IsNot Nothing Then
+            Dim ex As Exception = Failure
+            Failure = Nothing
+            Throw New InvalidOperationException("The program failed", ex)
+        End If
     End Sub
 
     Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
-        Return CType(Main.Invoke(f), T)
+        Dim result As T = Nothing
+        Ui(Sub() result = f())
+        Return result
     End Function
 
     ''' <summary>
