@@ -40,6 +40,8 @@ Public Class ExportTests
         p.SetText(sText)
         p.Ui(Sub() ModGlobals.EditFilename = "")
         p.Click(p.Main.rolExport)
+        ' the editor's next redraw resets the project box (DoUseInputNameChanged): let it pass first
+        p.WaitFor(Function() ModGlobals.ParseValid)
         Directory.CreateDirectory(sFolder)
         p.Ui(Sub() Export.txtFolder.Text = sFolder)
     End Sub
