@@ -20,14 +20,14 @@ Partial Class ctlEdit
     Private components As System.ComponentModel.IContainer
 
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents scrEditV As System.Windows.Forms.VScrollBar
+    Friend WithEvents scrEditV As EditScrollBar
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.scrEditV = New System.Windows.Forms.VScrollBar
+        Me.scrEditV = New EditScrollBar
         Me.SuspendLayout()
         '
         'scrEditV

@@ -591,6 +591,10 @@ SetFontExit:
         SetSelection(1, EditTextLength)
         Focus()
     End Sub
+    ''' <summary>Every character typed into the editor is its own: a menu mnemonic takes Alt.</summary>
+    Protected Overrides Function IsInputChar(ByVal charCode As Char) As Boolean
+        Return True
+    End Function
     ''' <summary>
     ''' Only the exact combinations listed are taken here. Returning True stops further key
     ''' processing. Any extra modifier changes keyData, and the key then passes through normally.
@@ -1537,4 +1541,11 @@ SetFontExit:
 
     End Sub
 
+End Class
+''' <summary>The editor's scroll bar: it scrolls with the mouse and leaves the keyboard to the editor.</summary>
+Friend Class EditScrollBar
+    Inherits System.Windows.Forms.VScrollBar
+    Public Sub New()
+        SetStyle(System.Windows.Forms.ControlStyles.Selectable, False)
+    End Sub
 End Class

@@ -137,7 +137,7 @@ Partial Friend Class frmMain
             dlgCommonDialogOpen.FileName = IO.Path.GetFileName(EditFilename)
         End If
         dlgCommonDialogOpen.Filter = "Text and RWAP Files (*.txt; *.rwap)|*.txt; *.rwap"
-        If dlgCommonDialogOpen.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If dlgCommonDialogOpen.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then ctlEdit1.Focus() : Exit Sub
         If VB.Len(dlgCommonDialogOpen.FileName) = 0 Then Exit Sub
         Dim sFilename As String
         sFilename = dlgCommonDialogOpen.FileName

@@ -43,6 +43,33 @@ Public Class EditTests
         Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 1) And iFlags))
     End Sub
 
+    ''' <summary>Runs xdotool: X events on the test's display, as a user's mouse and keys make them.</summary>
+    Private Sub Xdotool(ByVal sArgs As String)
+        Using xdotool As Process = Process.Start(New ProcessStartInfo("xdotool", sArgs) With {.UseShellExecute = False})
+            xdotool.WaitForExit()
+        End Using
+    End Sub
+
+    Private Sub ClickAndType(ByVal c As Control, ByVal x As Integer, ByVal y As Integer, ByVal sKeys As String)
+        Dim pt As Point = p.Ui(Function() c.PointToScreen(New Point(x, y)))
+        Xdotool("mousemove --sync " & pt.X & " " & pt.Y & " click 1")
+        Xdotool("type --delay 30 """ & sKeys & """")
+    End Sub
+
+    <Fact>
+    Public Sub KeysTypedOnTheDisplayReachTheEditorAfterAScrollBarClickOrACancelledOpen()
+        Dim sLines As String = String.Join(vbCrLf, Enumerable.Range(1, 100).Select(Function(i) "line " & i))
+        p.SetText(sLines)
+        ClickAndType(p.Main.ctlEdit1, 4, 4, "the fee shelf")
+        Assert.True(p.WaitFor(Function() ModGlobals.EditText = "the fee shelf" & sLines), p.Text())
+        p.SetText(sLines)
+        ClickAndType(p.Main.ctlEdit1.scrEditV, 5, 200, "the fee")
+        Assert.True(p.WaitFor(Function() ModGlobals.EditText = "the fee" & sLines), p.Text())
+        p.Modal(Sub() p.Press(Keys.O Or Keys.Control), Function(f) ProgramFixture.Answer(f, DialogResult.Cancel))
+        Xdotool("type --delay 30 "" shelf""")
+        Assert.True(p.WaitFor(Function() ModGlobals.EditText = "the fee shelf" & sLines), p.Text())
+    End Sub
+
     <Fact>
     Public Sub MouseClickDragAndDoubleClickPlaceAndSelect()
         p.SetText("alpha beta" & vbCrLf & "gamma delta")
