@@ -560,7 +560,7 @@ SetFontExit:
         If lenText > 0 Then
             SetUndo("Paste")
             If SelectStart > 0 And SelectLength > 0 Then EditDeleteSelection()
-            EditInsertChars(clipText)
+            EditInsertChars(clipText, "Paste")
             If Not EditFileDirty Then EditFileDirty = True : frmMain.UpdateFilename()
             ResetFilterIdle()
             ParseValid = False
@@ -723,11 +723,11 @@ SetFontExit:
         End Select
         MayProcessHotKeyDown = KeyCode = System.Windows.Forms.Keys.None
     End Function
-    Public Sub EditInsertChars(ByRef char_Renamed As String)
+    Public Sub EditInsertChars(ByRef char_Renamed As String, Optional ByVal uName As String = "Typing")
         ' Consecutive keystrokes share one undo step. A new snapshot is taken only when the last
         ' step was not Typing, was closed by caret movement, a click or an undo, or is in the redo
-        ' state.
-        If bIsRedo Or Not UndoName = "Typing" Or (UndoName = "Typing" And UndoClosed) Then SetUndo("Typing")
+        ' state. A paste inserts under the Paste step that DoEditPaste has just taken.
+        If bIsRedo Or Not UndoName = uName Or (UndoName = uName And UndoClosed) Then SetUndo(uName)
         Dim iLen As Integer, sNewText1 As String, sNewText2 As String
         iLen = Len(char_Renamed)
         If SelectLength Then EditDeleteSelection()
@@ -923,9 +923,9 @@ SetFontExit:
         Dim newPostn As Integer
         Dim column, line As Integer
         GetColumnLine(SelectStart + SelectLength, column, line)
-        ' And binds tighter than Or. The move therefore happens when the caret is above the last
-        ' line, or when Shift is up and a selection exists.
-        If line < EditLineCount - 1 Or (ClickShift And 1) = fNone And Not SelectLength = 0 Then
+        ' The caret moves down when it is above the last line. On the last line, with Shift up, a
+        ' selection is only collapsed to its end.
+        If line < EditLineCount - 1 Then
             Bugp(12292, "> EditArrowDown: line " & line & " column " & column & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
             If column >= EditLineData(ldLength, line + 1) Then
                 If StickyColumn = -1 Then StickyColumn = column
@@ -949,6 +949,8 @@ SetFontExit:
                 Else SetSelection(SelectStart, newPostn - SelectStart, 1)
             End If
             UndoClosed = True
+        ElseIf (ClickShift And 1) = fNone And Not SelectLength = 0 Then
+            SetInsertionPoint(SelectStart + SelectLength)
         Else
             MayAutoScroll(line)
         End If
@@ -1129,8 +1131,8 @@ SetFontExit:
                 sTest = Mid$(EditText, char_Renamed, 1)
                 If IsWord(sTest) Then
                     wPart2Start = char_Renamed + 1
-                    If CType(wPart2Start, Double) <> EditTextLength - 1 Then
-                        For nTermIndex = char_Renamed To EditTextLength - 1
+                    If CType(wPart2Start, Double) <> EditTextLength + 1 Then
+                        For nTermIndex = char_Renamed To EditTextLength
                             sTest = Mid$(EditText, nTermIndex, 1)
                             If IsWord(sTest) Then wPart2Start = nTermIndex + 1 Else Exit For
                         Next nTermIndex
@@ -1140,7 +1142,7 @@ SetFontExit:
                     sTest = Mid$(EditText, char_Renamed - 1, 1)
                     If IsWord(sTest) Then
                         wPart1Start = char_Renamed - 1
-                        If CType(wPart1Start, Double) <> EditTextLength - 1 Then
+                        If CType(wPart1Start, Double) <> 1 Then
                             For nTermIndex = char_Renamed - 1 To 1 Step -1
                                 sTest = Mid$(EditText, nTermIndex, 1)
                                 If IsWord(sTest) Then wPart1Start = nTermIndex Else Exit For
@@ -1160,15 +1162,15 @@ SetFontExit:
                     sTest = Mid$(EditText, char_Renamed, 1)
                     If iWord And IsWS(sTest) Then
                         wPart1Start = char_Renamed - 1
-                        If CType(wPart1Start, Double) <> EditTextLength - 1 Then
+                        If CType(wPart1Start, Double) <> 1 Then
                             For nTermIndex = char_Renamed - 1 To 1 Step -1
                                 sTest = Mid$(EditText, nTermIndex, 1)
                                 If IsWS(sTest) Then wPart1Start = nTermIndex Else Exit For
                             Next nTermIndex
                         End If
                         wPart2Start = char_Renamed + 1
-                        If CType(wPart2Start, Double) <> EditTextLength - 1 Then
-                            For nTermIndex = char_Renamed To EditTextLength - 1
+                        If CType(wPart2Start, Double) <> EditTextLength + 1 Then
+                            For nTermIndex = char_Renamed To EditTextLength
                                 sTest = Mid$(EditText, nTermIndex, 1)
                                 If IsWS(sTest) Then wPart2Start = nTermIndex + 1 Else Exit For
                             Next nTermIndex

@@ -242,8 +242,8 @@ Partial Friend Class frmMain
 
 			If (ParagraphLineCount > 0) Then
 				' Bit 4 marks every line of the paragraph that holds the cursor and is cleared on
-				' all other paragraphs.
-				If (SelectStart >= ParagraphStart And SelectStart < ParagraphEnd) Then
+				' all other paragraphs. The last paragraph holds it up to the end of the text.
+				If (SelectStart >= ParagraphStart And (SelectStart < ParagraphEnd Or NextChar = "")) Then
 					For i As Integer = ParagraphFirstLine To ParagraphLastLine
 						EditLineData(ldFlags, i) = EditLineData(ldFlags, i) Or 4
 					Next

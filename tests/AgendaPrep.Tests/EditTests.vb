@@ -43,6 +43,27 @@ Public Class EditTests
         Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 1) And iFlags))
     End Sub
 
+    <Fact>
+    Public Sub DownWithASelectionOnTheLastLineLeavesTheCaretAtItsEnd()
+        p.SetText("alpha" & vbCrLf & "bravo")
+        p.Press(Keys.A Or Keys.Control)
+        p.Press(Keys.Down)
+        Assert.Equal(Tuple.Create(13, 0), Selection())
+        p.Type("!")
+        Assert.Equal("alpha" & vbCrLf & "bravo!", p.Text())
+    End Sub
+
+    <Fact>
+    Public Sub TheLastParagraphIsCurrentWithTheCaretAtTheEndOfTheText()
+        p.SetText("One" & vbCrLf & vbCrLf & "Two")
+        p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(9, 2))
+        p.Raise(p.Main.ctlEdit1, "OnMouseUp", At(9, 2))
+        Assert.Equal(Tuple.Create(11, 0), Selection())
+        p.WaitFor(Function() ModGlobals.ParseValid)
+        Assert.Equal(ModGlobals.ldFlagParCur, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 2) And ModGlobals.ldFlagParCur))
+        Assert.Equal(0, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 0) And ModGlobals.ldFlagParCur))
+    End Sub
+
     ''' <summary>Runs xdotool: X events on the test's display, as a user's mouse and keys make them.</summary>
     Private Sub Xdotool(ByVal sArgs As String)
         Using xdotool As Process = Process.Start(New ProcessStartInfo("xdotool", sArgs) With {.UseShellExecute = False})
@@ -83,6 +104,14 @@ Public Class EditTests
         p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(8, 0))
         p.Raise(p.Main.ctlEdit1, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal(Tuple.Create(7, 4), Selection())
+        ' the last word, and a run of spaces at the end of the text, are selected whole
+        p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(8, 1))
+        p.Raise(p.Main.ctlEdit1, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(Tuple.Create(19, 5), Selection())
+        p.SetText("alpha   ")
+        p.Raise(p.Main.ctlEdit1, "OnMouseDown", At(7, 0))
+        p.Raise(p.Main.ctlEdit1, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(Tuple.Create(6, 3), Selection())
     End Sub
 
     <Fact>
@@ -118,6 +147,16 @@ Public Class EditTests
         p.Press(Keys.A Or Keys.Control)
         p.Press(Keys.X Or Keys.Control)
         Assert.Equal("", p.Text())
+        ' a paste over a selection is one step, undone to the text before it
+        p.SetText("three four")
+        For i As Integer = 1 To 5
+            p.Press(Keys.Right Or Keys.Shift)
+        Next
+        p.Press(Keys.V Or Keys.Control)
+        Assert.Equal("one twoone two four", p.Text())
+        p.Ui(Sub() p.Main.mnuEditUndo.PerformClick())
+        Assert.Equal("three four", p.Text())
+        Assert.Equal("Redo Paste", p.Ui(Function() p.Main.mnuEditUndo.Text))
     End Sub
 
     <Fact>
