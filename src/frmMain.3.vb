@@ -145,10 +145,10 @@ Partial Friend Class frmMain
 
 		OutputText = ""
 		ParseAll(txt, 1)
-		' The filtered text can be shorter than the original, so the cursor is clamped to its last
-		' index.
-		If (iCursorPosition > OutputText.Length - 1) Then
-			iCursorPosition = OutputText.Length - 1
+		' The filtered text can be shorter than the original, so the cursor is clamped to its end,
+		' after its last character.
+		If (iCursorPosition > OutputText.Length + 1) Then
+			iCursorPosition = OutputText.Length + 1
 		End If
 		If bKeepCursor Then
 			ctlEdit1.SetEditText(OutputText, iCursorPosition, 0)

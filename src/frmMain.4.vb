@@ -309,7 +309,7 @@ Partial Friend Class frmMain
 
         If posn = 1 Then 'Removing FIRST chars of EditText
             EditText = VB.Right(EditText, EditTextLength - posn - chars + 1)
-        ElseIf CharCount = EditTextLength Then 'removing trailing chars
+        ElseIf CharCount > EditTextLength Then 'removing trailing chars
             EditText = VB.Left(EditText, posn - 1)
         Else
             Pre_String = VB.Left(EditText, posn - 1)
@@ -341,7 +341,7 @@ Partial Friend Class frmMain
 
         If posn = 1 Then
             EditText = Text_Renamed & EditText
-        ElseIf CharCount = EditTextLength Then
+        ElseIf CharCount > EditTextLength Then
             EditText = EditText & Text_Renamed
         Else
             Pre_String = VB.Left(EditText, posn - 1)

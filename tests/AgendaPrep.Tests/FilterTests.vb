@@ -34,9 +34,21 @@ Public Class FilterTests
             p.SetText("")
             p.Type("Call   to order")
             Assert.True(p.WaitFor(Function() ModGlobals.EditText = "Call to order"), p.Text())
+            ' the caret stays at the end of the filtered text
+            p.Type("!")
+            Assert.Equal("Call to order!", p.Text())
         Finally
             p.Ui(Sub() ModGlobals.FilterIdleMsec = iIdle)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApplyKeepsTheTextsLastCharacterAndACaretOnAnEmptyText()
+        Assert.Equal("Meeting in Room B", Filtered("Meeting in Room  B"))
+        Assert.Equal("Meeting in Room B", Filtered("Meeting in Room" & vbCrLf & "B"))
+        Filtered("")
+        p.Type("x")
+        Assert.Equal("x", p.Text())
     End Sub
 
     <Fact>
