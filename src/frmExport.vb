@@ -259,7 +259,7 @@ Friend Class frmExport
 
         oSlateTextColor = FontDialog1.Color
         lblSlateTextColorSample.BackColor = oSlateTextColor
-        RedrawVideoPreview()
+        DoTextSettingsChanged()
     End Sub
 
     Private Sub txtSlateFontSize_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSlateFontSize.TextChanged
@@ -295,7 +295,7 @@ Friend Class frmExport
 
         oSlateTextColor = ColorDialog1.Color
         lblSlateTextColorSample.BackColor = oSlateTextColor
-        RedrawVideoPreview()
+        DoTextSettingsChanged()
 
     End Sub
 
@@ -563,9 +563,8 @@ Friend Class frmExport
 
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click
 
-        ' FormClosing may still cancel the close if validation fails, even after this flag is
-        ' cleared.
-        bExportLoaded = False
+        ' FormClosing cancels the close if validation fails; ExportClosing clears bExportLoaded
+        ' when the window really closes.
         Me.Close()
 
     End Sub
@@ -691,35 +690,35 @@ Friend Class frmExport
         ' The numeric checks all run before any setting other than the background path is written,
         ' so a failure leaves the rest unchanged.
         If IsNumeric(txtSlateFontSize.Text) = False Then
-            MsgBox("Font Size is not valid: " & txtPath.Text & vbCrLf & vbCrLf & _
+            MsgBox("Font Size is not valid: " & txtSlateFontSize.Text & vbCrLf & vbCrLf & _
                 "Enter a numeric value")
             GetCtrlValues = False
             Exit Function
         End If
 
         If IsNumeric(txtSlateXOrigin.Text) = False Then
-            MsgBox("Offxet X is not valid: " & txtPath.Text & vbCrLf & vbCrLf & _
+            MsgBox("Offxet X is not valid: " & txtSlateXOrigin.Text & vbCrLf & vbCrLf & _
                 "Enter a numeric value")
             GetCtrlValues = False
             Exit Function
         End If
 
         If IsNumeric(txtSlateYOrigin.Text) = False Then
-            MsgBox("Offxet Y is not valid: " & txtPath.Text & vbCrLf & vbCrLf & _
+            MsgBox("Offxet Y is not valid: " & txtSlateYOrigin.Text & vbCrLf & vbCrLf & _
                 "Enter a numeric value")
             GetCtrlValues = False
             Exit Function
         End If
 
         If IsNumeric(txtSlateFontSize1.Text) = False Then
-            MsgBox("Top Line Size is not valid: " & txtPath.Text & vbCrLf & vbCrLf & _
+            MsgBox("Top Line Size is not valid: " & txtSlateFontSize1.Text & vbCrLf & vbCrLf & _
                 "Enter a numeric value")
             GetCtrlValues = False
             Exit Function
         End If
 
         If IsNumeric(txtSlateYSpacing.Text) = False Then
-            MsgBox("Line Spacing is not valid: " & txtPath.Text & vbCrLf & vbCrLf & _
+            MsgBox("Line Spacing is not valid: " & txtSlateYSpacing.Text & vbCrLf & vbCrLf & _
                 "Enter a numeric value")
             GetCtrlValues = False
             Exit Function

@@ -376,7 +376,7 @@ Partial Friend Class frmMain
 				Case pmExport
 
 					' Lines past TitleMaxLines are dropped from the export. The collected lines
-					' are emitted only when a blank line follows a title line.
+					' are emitted when a blank line follows a title line, or at the end of the text.
 					If (IsTitleLine) Then
 						If (ParagraphLineCount <= TitleMaxLines) Then
 							lsLines.Add(sLine)
@@ -394,6 +394,7 @@ Partial Friend Class frmMain
 			LineCount = LineCount + 1
 
 		Loop Until EndOfPara Or Not IsTitleLine
+		If (lsLines.Count > 0) Then lsParagraphs.Add(LinesToString(lsLines))
 
 		' The hanging indent never carries over into the next paragraph.
 		HangingIndent = 0

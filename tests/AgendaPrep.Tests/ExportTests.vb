@@ -126,13 +126,15 @@ Public Class ExportTests
     Public Sub BadValuesGiveTheirMessageAndKeepTheWindowOpen()
         OpenExport(Path.Combine(ProgramFixture.Home, "bad"), "Title")
         Dim fSize As Single = p.Ui(Function() ModExport.ExportFontSize)
-        Assert.Equal("Font Size is not valid: " & vbCrLf & vbCrLf & "Enter a numeric value", p.Box(Sub() Export.txtSlateFontSize.Text = "big"))
+        Assert.Equal("Font Size is not valid: big" & vbCrLf & vbCrLf & "Enter a numeric value", p.Box(Sub() Export.txtSlateFontSize.Text = "big"))
         Assert.Equal(fSize, p.Ui(Function() ModExport.ExportFontSize))
         p.Ui(Sub() Export.txtSlateFontSize.Text = "16")
         Assert.StartsWith("Line Spacing is not valid", p.Box(Sub() Export.txtSlateYSpacing.Text = "x"))
         ' Done checks the values again and stays open
-        Assert.StartsWith("Line Spacing is not valid", p.Box(Sub() p.Click(Export.btnDone)))
+        Assert.StartsWith("Line Spacing is not valid: x", p.Box(Sub() p.Click(Export.btnDone)))
         Assert.True(p.Ui(Function() Export.Visible))
+        p.Press(Keys.E Or Keys.Control)
+        Assert.Equal(1, p.Ui(Function() Application.OpenForms.OfType(Of frmExport)().Count()))
         p.Ui(Sub()
                  Export.txtSlateFontSize.Text = "16"
                  Export.txtSlateYSpacing.Text = "75"
@@ -163,6 +165,39 @@ Public Class ExportTests
             Assert.Equal(New Size(720, 480), png.Size)
         End Using
         p.SetChecked(Export.chkUseInputName, True)
+        CloseExport()
+    End Sub
+
+    <Fact>
+    Public Sub ALastTitleWithNoReturnAfterItIsExported()
+        Dim sFolder As String = Path.Combine(ProgramFixture.Home, "last")
+        OpenExport(sFolder, "Roll Call")
+        Assert.Contains("1 PNG files were written", p.Box(Sub() p.Click(Export.btnExport)))
+        Assert.Single(Directory.GetFiles(Directory.GetDirectories(sFolder).Single()))
+        CloseExport()
+    End Sub
+
+    <Fact>
+    Public Sub APickedTextColourAndFontShowInThePreviewAtOnce()
+        OpenExport(Path.Combine(ProgramFixture.Home, "colour"), "Roll Call")
+        Dim before As Long = Preview()
+        p.Modal(Sub() p.Click(Export.btnTextChooseColor), Function(f)
+                                                                    ' a click on the first of the base colours, then OK
+                                                                    Dim swatch As Control = f.Controls.Cast(Of Control)().First(Function(c) c.GetType().Name = "BaseColorControl").Controls(0)
+                                                                    p.Click(swatch)
+                                                                    f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                                                    Return Nothing
+                                                                End Function)
+        Assert.NotEqual(before, Preview())
+        before = Preview()
+        p.Modal(Sub() p.Click(Export.btnTextChooseFont), Function(f)
+                                                               Dim fonts As ListBox = f.Controls.OfType(Of ListBox)().OrderBy(Function(l) l.Left).First()
+                                                               fonts.SelectedIndex = fonts.FindStringExact("DejaVu Serif")
+                                                               f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                                               Return Nothing
+                                                           End Function)
+        Assert.Equal("DejaVu Serif", p.Ui(Function() ModExport.ExportFont))
+        Assert.NotEqual(before, Preview())
         CloseExport()
     End Sub
 
