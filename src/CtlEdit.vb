@@ -108,6 +108,7 @@ Friend Class ctlEdit
         Dim oStr7, oStr8 As System.Drawing.SizeF
         oStr7 = gx.MeasureString("1234567", EditFont)
         oStr8 = gx.MeasureString("12345678", EditFont)
+        gx.Dispose()
         ' The width of one character is the difference between 8 and 7 characters, which cancels
         ' the fixed padding MeasureString adds. For example, 70 minus 62 gives 8 pixels.
         EditCharWidth = oStr8.Width - oStr7.Width
@@ -143,6 +144,7 @@ SetFontExit:
         twofontout = gx.MeasureString("12345678", oFont)
         boutout = gx.MeasureString("1234567W", oFont)
         ioutout = gx.MeasureString("1234567i", oFont)
+        gx.Dispose()
         halfout = twofontout.Width - onefontout.Width
         Wdelta = boutout.Width - onefontout.Width
         idelta = ioutout.Width - onefontout.Width
@@ -233,6 +235,7 @@ SetFontExit:
         Dim gX As System.Drawing.Graphics = CreateGraphics()
         Dim oStr As System.Drawing.SizeF
         oStr = gX.MeasureString(sText, EditFont)
+        gX.Dispose()
         GetTextWidth = oStr.Width
     End Function
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
@@ -242,7 +245,9 @@ SetFontExit:
         Redraw(gx, rClipRect)
     End Sub
     Public Sub Redraw()
-        Redraw(CreateGraphics, New System.Drawing.Rectangle(0, 0, Width, Height))
+        Using gx As System.Drawing.Graphics = CreateGraphics()
+            Redraw(gx, New System.Drawing.Rectangle(0, 0, Width, Height))
+        End Using
     End Sub
     ''' <summary>
     ''' Repaints only the caret rectangle, one pixel wide and one line high. Nothing is drawn when
@@ -259,7 +264,9 @@ SetFontExit:
             y1 = MarginLTRB + EditLineHeight * vLine
             y2 = y1 + EditLineHeight
             rClipRect = New System.Drawing.Rectangle(x1, y1, x2 - x1, y2 - y1)
-            Redraw(CreateGraphics, rClipRect)
+            Using gx As System.Drawing.Graphics = CreateGraphics()
+                Redraw(gx, rClipRect)
+            End Using
         End If
     End Sub
     ''' <summary>
@@ -389,7 +396,7 @@ SetFontExit:
         If InvertEnable = ieOff Then InvertState = isNormal : CaretWick = CaretCount : InvertEnable = ieOn : InvertShow()
     End Sub
     Public Sub InvertOff()
-        If InvertEnable = ieOn Then InvertEnable = ieOff : InvertHide()
+        If InvertEnable = ieOn Then InvertHide() : InvertEnable = ieOff
     End Sub
     Public Sub InvertShow()
         ' All three conditions must hold. The statements after the colon belong to the innermost
@@ -798,9 +805,9 @@ SetFontExit:
             Dim sNewText1, sNewText2 As String
             Dim lenDel As Integer
             lenDel = 1
-            ' A CRLF at the caret is removed as a pair. The pair test is made only while
-            ' EditTextLength - SelectStart exceeds 2; otherwise exactly one character goes.
-            If EditTextLength - SelectStart > 2 Then If Mid(EditText, SelectStart, 2) = pCRLF() Then lenDel = 2
+            ' A CRLF at the caret is removed as a pair. The pair test is made only while a
+            ' character follows the caret; otherwise exactly one character goes.
+            If EditTextLength - SelectStart > 0 Then If Mid(EditText, SelectStart, 2) = pCRLF() Then lenDel = 2
             If SelectStart = 1 Then
                 EditText = Microsoft.VisualBasic.Right(EditText, EditTextLength - lenDel)
             Else
@@ -1015,7 +1022,7 @@ SetFontExit:
             frmMain.MayReDimEditLines(EditLineCount)
             'insert fields from iStartLine+1 to EditLineCount-1 down to iStartLine+2 to EditLineCount
             If iStartLine < EditLineCount - 1 Then
-                For line = EditLineCount - 1 To iStartLine + 1 Step -1
+                For line = EditLineCount To iStartLine + 2 Step -1
                     For lineShift = 0 To 3
                         EditLineData(lineShift, line) = EditLineData(lineShift, line - 1)
                     Next lineShift

@@ -41,6 +41,12 @@ Public Class EditTests
         p.WaitFor(Function() ModGlobals.ParseValid)
         Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 0) And iFlags))
         Assert.Equal(iFlags, p.Ui(Function() ModGlobals.EditLineData(ModGlobals.ldFlags, 1) And iFlags))
+        ' Delete on a line break with little text after it takes the whole break
+        p.SetText("ab" & vbCrLf & "c")
+        p.Press(Keys.Right)
+        p.Press(Keys.Right)
+        p.Press(Keys.Delete)
+        Assert.Equal("abc", p.Text())
     End Sub
 
     <Fact>
