@@ -147,9 +147,9 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub frmMain_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
-        ' Layout only runs in the Normal state. A minimized form would make these subtractions
-        ' negative.
-        If (WindowState = FormWindowState.Normal) Then
+        ' Layout runs in the Normal and Maximized states. A minimized form would make these
+        ' subtractions negative.
+        If (WindowState <> FormWindowState.Minimized) Then
             DoResize()
         End If
     End Sub

@@ -65,12 +65,12 @@ Partial Friend Class frmMain
 		Dim int1 As Integer
 
 		If (BugSwitch) Then modBug.Bug("frmMain.GetCtrlValues")
-		' Empty, non-numeric or non-positive entries leave the previous value in place.
-		If (txtTitleMaxLines.Text <> "" And IsNumeric(txtTitleMaxLines.Text) = True) Then
+		' Empty, non-numeric, non-positive or too large entries leave the previous value in place.
+		If (txtTitleMaxLines.Text <> "" And IsInteger(txtTitleMaxLines.Text) = True) Then
 			If (CInt(txtTitleMaxLines.Text) > 0) Then TitleMaxLines = CInt(txtTitleMaxLines.Text)
 		End If
 
-		If (txtTitleCharPerLine.Text <> "" And IsNumeric(txtTitleCharPerLine.Text) = True) Then
+		If (txtTitleCharPerLine.Text <> "" And IsInteger(txtTitleCharPerLine.Text) = True) Then
 			If (CInt(txtTitleCharPerLine.Text) > 0) Then
 				int1 = CInt(txtTitleCharPerLine.Text)
 				' Widths outside 15..170 are ignored and the old width is kept.

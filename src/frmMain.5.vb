@@ -169,8 +169,7 @@ Partial Friend Class frmMain
         End If
         ' A Cancel from the filter prompt aborts the save. No saves the text unfiltered.
         If (result = MsgBoxResult.Yes) AndAlso MayFilterSaveFile() <> MsgBoxResult.Cancel Then
-            DoSave(EditFilename)
-            EditFileDirty = False
+            If DoSave(EditFilename) Then EditFileDirty = False
             UpdateFilename()
         End If
         ctlEdit1.Focus()
@@ -188,8 +187,7 @@ ExitSub:
         GetCtrlValues()
         result = FileSaveAsDialog()
         If (result = MsgBoxResult.Yes) AndAlso MayFilterSaveFile() <> MsgBoxResult.Cancel Then
-            DoSave(EditFilename)
-            EditFileDirty = False
+            If DoSave(EditFilename) Then EditFileDirty = False
             UpdateFilename()
         End If
         ctlEdit1.Focus()
@@ -383,8 +381,8 @@ ExitSub:
         sText = ""
         Try
             ' The loop has no end test. LineInput throws at end of file and the empty Catch ends
-            ' the read. A failure partway keeps the lines read so far. Every line, the last
-            ' included, gets a CrLf.
+            ' the read. Any other failure is reported and the text and file name stay as they
+            ' were. Every line, the last included, gets a CrLf.
             FileOpen(2, sFile, OpenMode.Input)
             Do
                 sLine = LineInput(2)
@@ -393,8 +391,12 @@ ExitSub:
                     & Len(sLine) _
                     & " All " & Len(sText))
             Loop
-        Catch ex As Exception
+        Catch ex As IO.EndOfStreamException
 
+        Catch ex As Exception
+            FileClose(2)
+            MsgBox("File not read: " & sFile & vbCrLf & vbCrLf & ex.Message)
+            Exit Sub
         End Try
         ' File number 2 is also used by DoSave, so it must be closed here in every case.
         FileClose(2)
@@ -428,8 +430,9 @@ ExitSub:
             If EditFilename = "" Then MayCloseSaveFile = FileSaveAsDialog()
             Bug("- MayCloseSaveFile after Dialog: result " & result)
             If MayCloseSaveFile = MsgBoxResult.Yes Then
-                If MayFilterSaveFile() = MsgBoxResult.Cancel Then GoTo ExitSub
-                DoSave(EditFilename)
+                If MayFilterSaveFile() = MsgBoxResult.Cancel Then MayCloseSaveFile = MsgBoxResult.Cancel : GoTo ExitSub
+                ' A save that fails returns Cancel, so the caller keeps the text.
+                If Not DoSave(EditFilename) Then MayCloseSaveFile = MsgBoxResult.Cancel : GoTo ExitSub
                 EditFileDirty = False
                 UpdateFilename()
             End If
@@ -487,6 +490,7 @@ ExitSub:
                 lblFilename.Font, _
                 lblFilename.Width - CInt(szHead.Width) _
                 , True)
+            w.Dispose()
             ' A trailing " *" and button 2 on mark unsaved changes.
             If EditFileDirty Then
                 SetButtonOn(2, True)
@@ -517,11 +521,11 @@ ExitSub:
         sFn = IO.Path.GetFileNameWithoutExtension(EditFilename)
         sEx = GetFileFormat(EditFilename)
         ' A named file in another format is offered under the same folder and name with .rwap.
-        ' EditFilename is changed before the dialog opens.
+        ' EditFilename changes only when a file is chosen.
         If (sFn.Length > 0) And (sEx.Length > 0) And Not sEx = "RWAP" Then
-            EditFilename = IO.Path.GetDirectoryName(EditFilename) + "\" + sFn + ".rwap"
-            dlgCommonDialogSave.FileName = IO.Path.GetFileName(EditFilename)
-            dlgCommonDialogSave.InitialDirectory = IO.Path.GetDirectoryName(EditFilename)
+            sFile = IO.Path.GetDirectoryName(EditFilename) + "\" + sFn + ".rwap"
+            dlgCommonDialogSave.FileName = IO.Path.GetFileName(sFile)
+            dlgCommonDialogSave.InitialDirectory = IO.Path.GetDirectoryName(sFile)
         Else
             dlgCommonDialogSave.FileName = "*.rwap"
             dlgCommonDialogSave.InitialDirectory = System.Windows.Forms.Application.StartupPath
@@ -569,23 +573,25 @@ ExitSub:
         MayFilterSaveFile = result
     End Function
 
-    Private Sub DoSave(ByRef sFile As String)
+    Private Function DoSave(ByRef sFile As String) As Boolean
         Bugp(16384, "> DoFileSave")
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         ctlEdit1.SetMousePointer(System.Windows.Forms.Cursors.WaitCursor)
-        ' Any open or write error jumps to the close and is not reported.
+        ' Any open or write error jumps to the close, is reported, and the save returns False.
         On Error GoTo ExitSub_FileSave
         FileOpen(2, sFile, OpenMode.Output)
-        ' PrintLine writes EditText followed by a line end.
-        PrintLine(2, EditText)
+        ' Print writes EditText as it is, so opening and saving a file again adds no line.
+        Print(2, EditText)
+        DoSave = True
 ExitSub_FileSave:
+        If Not DoSave Then MsgBox("File not saved: " & sFile & vbCrLf & vbCrLf & Err.Description)
         FileClose(2)
         On Error GoTo 0
         Me.Cursor = System.Windows.Forms.Cursors.Default
 
         ctlEdit1.SetMousePointer(System.Windows.Forms.Cursors.IBeam)
         Bugp(16384, "< DoFileSave")
-    End Sub
+    End Function
 
     Private Sub mnuFileSend_Click()
         Dim sMsg As String

@@ -21,6 +21,17 @@ Public Class FileTests
         p.Modal(Sub() p.Press(Keys.O Or Keys.Control), Function(f) ProgramFixture.Answer(f, DialogResult.Cancel))
         p.Modal(Sub() p.Click(p.Main.rolOpen), Function(f) ProgramFixture.Answer(f, DialogResult.Cancel))
         Assert.Equal(sFile, p.Ui(Function() ModGlobals.EditFilename))
+        ' a file that another program holds cannot be read: the message, and the text and its name stay
+        Dim sLocked As String = Path.Combine(ProgramFixture.Home, "locked.txt")
+        File.WriteAllText(sLocked, "Locked" & vbCrLf)
+        Using lock As New FileStream(sLocked, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Dim texts As List(Of Object) = p.Modals(Sub() p.Main.mnuFileOpen.PerformClick(),
+                                                    Function(f) ProgramFixture.PickFile(f, sLocked),
+                                                    Function(f) ProgramFixture.BoxText(f) & ProgramFixture.Answer(f, DialogResult.OK))
+            Assert.StartsWith("File not read: " & sLocked, CStr(texts(1)))
+        End Using
+        Assert.Equal("Welcome to the board meeting" & vbCrLf & vbCrLf & "1. Minutes", p.Text())
+        Assert.Equal(sFile, p.Ui(Function() ModGlobals.EditFilename))
     End Sub
 
     <Fact>
