@@ -528,6 +528,7 @@ Module ModGlobals
                 g = Graphics.FromImage(bitMap)
                 g.FillRectangle(New Pen(Color.FromArgb(255, 0, 0, 0)).Brush, 0, 0, bitMap.Width, bitMap.Height)
             End If
+            g.Dispose()
         Catch ex As Exception
             Bug("CreateNewBitmap: iWidth " & iWidth & " iHeight " & iHeight & " bTransparent " & bTransparent & " exception: " & vbCrLf & ex.ToString())
         End Try
@@ -554,7 +555,11 @@ Module ModGlobals
             Try
                 If useFileStream Then
                     fileStream = New FileStream(sPath, FileMode.Open, FileAccess.Read)
-                    bitMap = Image.FromStream(fileStream)
+                    ' The image keeps a copy of the file's bytes, which must stay open while the
+                    ' image is used; the file itself is closed at once.
+                    Dim memoryStream As New MemoryStream()
+                    fileStream.CopyTo(memoryStream)
+                    bitMap = Image.FromStream(memoryStream)
                     fileStream.Close()
                     fileStream.Dispose()
                 Else
@@ -674,9 +679,9 @@ Module ModGlobals
     End Function
 
     ''' <summary>
-    ''' Returns False for a missing or non-image path, a size other than the native export size, or
-    ''' an unsupported pixel format. bErrorMsg only governs the size message; the missing-file and
-    ''' pixel-format messages are shown regardless.
+    ''' Returns False for a missing, unreadable or non-image path, a size other than the native
+    ''' export size, or an unsupported pixel format. bErrorMsg only governs the size message; the
+    ''' missing-file and pixel-format messages are shown regardless.
     ''' </summary>
     Public Function IsImageFileValid(sPath As String, Optional ByVal bErrorMsg As Boolean = False, Optional sFileType As String = "") As Boolean
         Dim bitImage As System.Drawing.Bitmap = Nothing
@@ -694,10 +699,15 @@ Module ModGlobals
                         End If
                         MsgBox(sFileType & " resolution is not valid (" & bitImage.Width & " x " & bitImage.Height & "). Please select an Image file with resolution " & ExportImageWidth & " x " & ExportImageHeight & ", or Cancel")
                     End If
+                    bitImage.Dispose()
                     Return False
                 ElseIf Not IsValidPixelFormat(bitImage.PixelFormat, True) Then
+                    bitImage.Dispose()
                     Return False
                 End If
+                bitImage.Dispose()
+            Else
+                Return False
             End If
         Else
             MsgBox("Export Background Image is missing, or not the correct format:" & vbCrLf & vbCrLf & pQuote() & ExportBkgPath(ExportResolution) & pQuote())

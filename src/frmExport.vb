@@ -748,8 +748,9 @@ Friend Class frmExport
         ExportAlignment = HorizontalAlignmentToString(cboSlateAlignment.SelectedIndex)
 
         ExportTextBackdropColor = oBackdropColor
-        ' A non-numeric opacity keeps the previous value, and the result is held to 0..100.
-        If IsNumeric(txtBackdropOpacity.Text) Then
+        ' A non-numeric or too large opacity keeps the previous value, and the result is held to
+        ' 0..100.
+        If IsInteger(txtBackdropOpacity.Text) Then
             ExportTextBackdropOpacity = CInt(txtBackdropOpacity.Text)
         End If
         If ExportTextBackdropOpacity < 0 Then ExportTextBackdropOpacity = 0
@@ -908,7 +909,7 @@ Friend Class frmExport
                 End If
             Next iLine
             iEndLine = iStartLine
-            If iStartLine + 1 < EditLineCount - 1 Then
+            If iStartLine + 1 <= EditLineCount - 1 Then
                 For iLine = iStartLine + 1 To EditLineCount - 1
                     If (EditLineData(3, iLine) And 2) Then
                         iEndLine = iLine
@@ -946,23 +947,31 @@ Friend Class frmExport
 
                     Dim oImage As Bitmap = ReadBitmapFromFile(ExportBkgPath(ExportResolution), True)
                     oG.DrawImage(oImage, 0, 0, oBlackBitmap.Width, oBlackBitmap.Height)
+                    oImage.Dispose()
 
                 Else
+                    oG.Dispose() : oBlackBitmap.Dispose()
                     Exit Sub
                 End If
             Else
+                oG.Dispose() : oBlackBitmap.Dispose()
                 Exit Sub
             End If
         End If
+        oG.Dispose()
 
         ' The slate is rendered at full output size and only then scaled into the picture box, so
         ' the preview matches the exported layout.
         RenderSlate(lsLines, oBlackBitmap, -1)
 
+        Dim oOldPreview As Image = picVideoPreview.Image
         m_oPreviewBitmap = New Bitmap(picVideoPreview.Width, picVideoPreview.Height, Imaging.PixelFormat.Format24bppRgb)
         oG1 = Graphics.FromImage(m_oPreviewBitmap)
         oG1.DrawImage(oBlackBitmap, 0, 0, m_oPreviewBitmap.Width, m_oPreviewBitmap.Height)
+        oG1.Dispose()
+        oBlackBitmap.Dispose()
         picVideoPreview.Image = m_oPreviewBitmap
+        If oOldPreview IsNot Nothing Then oOldPreview.Dispose()
         picVideoPreview.Refresh()
 
     End Sub

@@ -308,8 +308,8 @@ ExitSub:
                     End If
                 End If
                 ' ConstructExportPage takes a zero-based page index, one less than the file
-                ' number.
-                ModExport.ConstructExportPage(sPNGFile, lsPara, nCount - 1)
+                ' number. A page that is not written ends the export with its message.
+                If Not ModExport.ConstructExportPage(sPNGFile, lsPara, nCount - 1) Then Throw New IO.IOException("PNG file not written: " & sPNGFile)
 
                 ' A negative RWChecker result stops after the page just written. nCount then
                 ' reports the pages actually produced.

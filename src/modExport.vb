@@ -299,7 +299,7 @@ Module modExport
         Else
             Bug("< ConstructExportPage FAILED")
         End If
-        bOK = True
+        bOK = ConstructExportPage
 
         Return bOK
     End Function
@@ -563,6 +563,7 @@ Module modExport
         Else
             Bug("< RenderSlate FAILED")
         End If
+        pGraphics.Dispose()
         RenderSlate = bOK
     End Function
 

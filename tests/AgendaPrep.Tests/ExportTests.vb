@@ -139,10 +139,14 @@ Public Class ExportTests
                  Export.txtSlateFontSize.Text = "16"
                  Export.txtSlateYSpacing.Text = "75"
              End Sub)
+        ' a picture of the wrong size, then a file that is no picture: the dialog opens again after each
         Dim sSmall As String = Png(Path.Combine(ProgramFixture.Home, "small.png"), 100, 100)
+        Dim sBroken As String = Path.Combine(ProgramFixture.Home, "broken.png")
+        File.WriteAllText(sBroken, "not a picture")
         Dim texts As List(Of Object) = p.Modals(Sub() p.Click(Export.btnBgndPath),
                                                 Function(f) ProgramFixture.PickFile(f, sSmall),
                                                 Function(f) ProgramFixture.BoxText(f) & ProgramFixture.Answer(f, DialogResult.OK),
+                                                Function(f) ProgramFixture.PickFile(f, sBroken),
                                                 Function(f) ProgramFixture.Answer(f, DialogResult.Cancel))
         Assert.Equal("Background Image resolution is not valid (100 x 100). Please select an Image file with resolution 720 x 480, or Cancel", texts(1))
         Assert.Equal("", p.Ui(Function() Export.txtPath.Text))

@@ -97,9 +97,15 @@ Public Class ProgramFixture
                 Thread.Sleep(50)
                 dialog = TopModal(before)
             End While
-            results.Add(Ui(Function() answer(dialog)))
-            ' the answer closed its window, or opened another one over it
-            While TopModal(before) Is dialog And Date.Now < limit
+            ' a window that closes and opens again hides and shows: two changes
+            Dim changes As Integer = 0
+            Dim counter As EventHandler = Sub() changes += 1
+            results.Add(Ui(Function()
+                               AddHandler dialog.VisibleChanged, counter
+                               Return answer(dialog)
+                           End Function))
+            ' the answer closed its window, or opened another one over it, or it opened again
+            While TopModal(before) Is dialog And changes < 2 And Date.Now < limit
                 Thread.Sleep(50)
             End While
         Next
