@@ -405,12 +405,16 @@ Public Class RolloverControl
             If (RectangleF.FromLTRB(0, 0, Width, Height).Contains(e.X, e.Y)) Then 'Mouse drift inside
                 If (Over = 0) Then
                     Over = 1
-                    Redraw(CreateGraphics())
+                    Using g As Graphics = CreateGraphics()
+                        Redraw(g)
+                    End Using
                 End If
             Else 'Mouse drift outside
                 If (Over) Then
                     Over = 0
-                    Redraw(CreateGraphics())
+                    Using g As Graphics = CreateGraphics()
+                        Redraw(g)
+                    End Using
                 End If
             End If
         End If
@@ -526,11 +530,11 @@ Public Class RolloverControl
         ' the bottom colour.
         If (Len(m_strTitleTop) <> 0 Or Len(m_strTitleBottom) <> 0) Then
             rect.Height = Me.Height \ 2
-            DrawTitleInBox(g, state, rect, m_strTitleTop)
+            DrawTitleInBox(g, m_iState, rect, m_strTitleTop)
             rect.Y = Me.Height \ 2
-            DrawTitleInBox(g, state, rect, m_strTitleBottom)
+            DrawTitleInBox(g, m_iState, rect, m_strTitleBottom)
         ElseIf (Len(m_strTitle) <> 0) Then
-            DrawTitleInBox(g, state, rect, m_strTitle)
+            DrawTitleInBox(g, m_iState, rect, m_strTitle)
         End If
 
         'NOTE: If an icon is specified for this button, then display the icon in the lower right of the button...
@@ -674,6 +678,8 @@ Public Class RolloverControl
                 ' (54 - 3) \ 11 = 4. At 0 or below, the wrap loop does not run and no text is
                 ' drawn.
                 lLines = (rect.Height - m_iRwTextMarginY) \ lineHeight
+                ' sAry holds ten lines, so a taller box still lays out at most ten.
+                If (lLines > sAry.Length) Then lLines = sAry.Length
                 If (lLines = 1) Then
                     'Text must be truncated to fit.
                     sAry(0) = TruncateString(g, sText, m_oFontTitleSmall, rect.Width - m_iRwTextMarginX, True)
