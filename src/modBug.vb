@@ -19,7 +19,7 @@ Module modBug
     ' Invert bug
     Public Const BUG_INVERT As Integer = &H3004
     Public Const BUG_VINVERT As Integer = &H4004
-    Public Const BUG_VVINVERT As Integer = &H4004
+    Public Const BUG_VVINVERT As Integer = &H5004
 
     ' Paint bug
     Public Const BUG_PAINT As Integer = &H3004

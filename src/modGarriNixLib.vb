@@ -99,15 +99,15 @@ Module modGarriNixLib
     Public Const BUG_PKG_DEFAULT As Integer = &H1
     Public Const BUG_P1 As Integer = &H2 ' show sending and receiving messages, script and device
     Public Const BUG_P2 As Integer = &H4
-    Public Const BUG_P3 As Integer = &H4
-    Public Const BUG_P4 As Integer = &H4
-    Public Const BUG_P5 As Integer = &H4
-    Public Const BUG_P6 As Integer = &H4
-    Public Const BUG_P7 As Integer = &H4
-    Public Const BUG_P8 As Integer = &H4
-    Public Const BUG_P9 As Integer = &H4
-    Public Const BUG_P10 As Integer = &H4
-    Public Const BUG_P11 As Integer = &H4
+    Public Const BUG_P3 As Integer = &H8
+    Public Const BUG_P4 As Integer = &H10
+    Public Const BUG_P5 As Integer = &H20
+    Public Const BUG_P6 As Integer = &H40
+    Public Const BUG_P7 As Integer = &H80
+    Public Const BUG_P8 As Integer = &H100
+    Public Const BUG_P9 As Integer = &H200
+    Public Const BUG_P10 As Integer = &H400
+    Public Const BUG_P11 As Integer = &H800
 
     'Note: new ones creating combinations of level and package id
 
