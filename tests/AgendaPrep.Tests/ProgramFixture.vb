@@ -97,6 +97,7 @@ Public Class ProgramFixture
                 Thread.Sleep(50)
                 dialog = TopModal(before)
             End While
+            StopThumbnails(dialog)
             ' a window that closes and opens again hides and shows: two changes
             Dim changes As Integer = 0
             Dim counter As EventHandler = Sub() changes += 1
@@ -113,6 +114,30 @@ Public Class ProgramFixture
         Main.EndInvoke(running)
         Return results
     End Function
+
+    ''' <summary>
+    ''' Mono's file dialog draws the thumbnails of the pictures it lists from a thread that holds a
+    ''' lock while the UI thread draws each one; a click that closes the dialog takes that lock on
+    ''' the UI thread, and then both wait for ever. So the thumbnails are stopped first, here, once
+    ''' the folder is listed: the dialog no longer holds them, and this thread ends them.
+    ''' </summary>
+    Private Sub StopThumbnails(ByVal dialog As Form)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim view As Control = Ui(Function() dialog.Controls.Cast(Of Control)().FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView"))
+        If view Is Nothing Then Return
+        Dim field As Reflection.FieldInfo = view.GetType().GetField("thumbCreator", flags)
+        Dim creator As Object = Nothing
+        Dim limit As Date = Date.Now.AddSeconds(10)
+        While creator Is Nothing And Date.Now < limit
+            creator = Ui(Function()
+                             Dim c As Object = field.GetValue(view)
+                             field.SetValue(view, Nothing)
+                             Return c
+                         End Function)
+            If creator Is Nothing Then Thread.Sleep(50)
+        End While
+        If creator IsNot Nothing Then creator.GetType().GetMethod("Stop").Invoke(creator, Nothing)
+    End Sub
 
     Private Function TopModal(ByVal before As List(Of Form)) As Form
         Return Ui(Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible And f.Modal And Not before.Contains(f)))
