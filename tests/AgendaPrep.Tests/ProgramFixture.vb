@@ -127,15 +127,11 @@ Public Class ProgramFixture
         If view Is Nothing Then Return
         Dim field As Reflection.FieldInfo = view.GetType().GetField("thumbCreator", flags)
         Dim creator As Object = Nothing
-        Dim limit As Date = Date.Now.AddSeconds(10)
-        While creator Is Nothing And Date.Now < limit
-            creator = Ui(Function()
-                             Dim c As Object = field.GetValue(view)
-                             field.SetValue(view, Nothing)
-                             Return c
-                         End Function)
-            If creator Is Nothing Then Thread.Sleep(50)
-        End While
+        WaitFor(Function()
+                    creator = field.GetValue(view)
+                    field.SetValue(view, Nothing)
+                    Return creator IsNot Nothing
+                End Function)
         If creator IsNot Nothing Then creator.GetType().GetMethod("Stop").Invoke(creator, Nothing)
     End Sub
 
