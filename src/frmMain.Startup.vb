@@ -6,9 +6,6 @@ Imports System.IO
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-#Region "Windows Form Designer generated code "
-#End Region
-
     ' MayOpenNewInstance()
     ' Open a new instance of the application?
     Public Sub MayOpenNewInstance(ByRef lsArgs As ReadOnlyCollection(Of String))
