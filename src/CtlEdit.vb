@@ -67,9 +67,9 @@ Friend Class ctlEdit
             Bug("SetFont valid: Name " & EditFontName & " Size " & EditFontSize & " Bold " & EditFontBold)
         Else
             Bug("SetFont NOT valid, reset and exit: Name " & EditFontName & " Size " & EditFontSize & " Bold " & EditFontBold)
-            EditFontName = "Lucida Console"
-            EditFontSize = 10
-            EditFontBold = False
+            EditFontName = DefaultEditFontName
+            EditFontSize = DefaultEditFontSize
+            EditFontBold = DefaultEditFontBold
             FontValid = False
             GoTo SetFontExit
         End If
@@ -86,9 +86,9 @@ Friend Class ctlEdit
         If Not IsFontMonoSpaced(EditFont) Then
             MsgBox("Font selection must have same-width characters" & vbCrLf & _
             "Please select a mono-spaced font, like Lucida Console or Courier.")
-            EditFontName = "Lucida Console"
-            EditFontSize = 10
-            EditFontBold = False
+            EditFontName = DefaultEditFontName
+            EditFontSize = DefaultEditFontSize
+            EditFontBold = DefaultEditFontBold
             If EditFontBold Then
                 EditFont = New System.Drawing.Font(EditFontName, EditFontSize * EditFontScale, System.Drawing.FontStyle.Bold)
             Else
@@ -160,7 +160,7 @@ SetFontExit:
         If Not FontValid Or EditDimLines = 0 Then
             IsFontValid = False
         Else
-            IsFontValid = (EditFontSize >= 7 And EditFontSize <= 25)
+            IsFontValid = (EditFontSize >= MinEditFontSize And EditFontSize <= MaxEditFontSize)
         End If
     End Function
 

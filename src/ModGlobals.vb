@@ -580,7 +580,7 @@ Module ModGlobals
                 If iRetry > 10 Then
                     Exit While
                 Else
-                    Sleep(SCREEN_MOVE_INSET)
+                    Sleep(50)
                 End If
             End Try
         End While

@@ -617,7 +617,7 @@ Friend Class frmExport
 
         ' The advanced panel opens only when a value differs from 10% offsets, a top line equal to
         ' the font size, or 75% spacing.
-        Dim bAdv As Boolean = (ExportXOrigin <> 0.1F) Or (ExportYOrigin <> 0.1F) Or (ExportFontSize1 <> ExportFontSize) Or (ExportYSpacing <> 0.75F)
+        Dim bAdv As Boolean = (ExportXOrigin <> EXPORT_XORIGIN_DEFAULT) Or (ExportYOrigin <> EXPORT_YORIGIN_DEFAULT) Or (ExportFontSize1 <> ExportFontSize) Or (ExportYSpacing <> EXPORT_YSPACING_DEFAULT)
         chkSlateAdvanced.Checked = bAdv
         Me.pnlSlateAdvanced.Visible = bAdv
         Dim iHeightEven As Integer = MultiGetEvenHeight(-1)
@@ -738,7 +738,7 @@ Friend Class frmExport
         If IsNumeric(txtSlateFontSize.Text) Then
             ExportFontSize = CSng(txtSlateFontSize.Text)
         Else
-            ExportFontSize = 16
+            ExportFontSize = EXPORT_FONT_SIZE_DEFAULT
         End If
         ' Font size is held to 3..300. The default of 16 applies only if the text is not numeric.
         If ExportFontSize > 300 Then ExportFontSize = 300
@@ -811,7 +811,7 @@ Friend Class frmExport
         ExportAddPreview = chkAddPreview.CheckState
         ' A non-integer count falls back to 10, and the result is held to 1..50.
         If IsInteger(txtAddPreviewCount.Text) = False Then
-            ExportAddPreviewCount = 10
+            ExportAddPreviewCount = EXPORT_PREVIEW_COUNT_DEFAULT
         Else
             ExportAddPreviewCount = CInt(txtAddPreviewCount.Text)
         End If

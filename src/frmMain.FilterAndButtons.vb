@@ -725,7 +725,7 @@ Partial Friend Class frmMain
     End Sub
     Private Sub rolSizeUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rolSizeUp.Click
         ' Edit font size stays within 7 to 25; Reset returns it to 10.
-        If EditFontSize < 25 Then
+        If EditFontSize < MaxEditFontSize Then
             EditFontSize = EditFontSize + 1
             SetEditFont()
         End If
@@ -733,7 +733,7 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub rolSizeDown_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rolSizeDown.Click
-        If EditFontSize > 7 Then
+        If EditFontSize > MinEditFontSize Then
             EditFontSize = EditFontSize - 1
             SetEditFont()
         End If
@@ -741,8 +741,8 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub rolReset_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rolReset.Click
-        If EditFontSize <> 10 Then
-            EditFontSize = 10
+        If EditFontSize <> DefaultEditFontSize Then
+            EditFontSize = DefaultEditFontSize
             SetEditFont()
         End If
         ResetFilterIdle()

@@ -62,7 +62,7 @@ Partial Friend Class frmMain
 	
 	
 	Public Sub GetCtrlValues()
-		Dim int1 As Integer
+		Dim iCharPerLine As Integer
 
 		If (BugSwitch) Then modBug.Bug("frmMain.GetCtrlValues")
 		' Empty, non-numeric, non-positive or too large entries leave the previous value in place.
@@ -72,10 +72,10 @@ Partial Friend Class frmMain
 
 		If (txtTitleCharPerLine.Text <> "" And IsInteger(txtTitleCharPerLine.Text) = True) Then
 			If (CInt(txtTitleCharPerLine.Text) > 0) Then
-				int1 = CInt(txtTitleCharPerLine.Text)
+				iCharPerLine = CInt(txtTitleCharPerLine.Text)
 				' Widths outside 15..170 are ignored and the old width is kept.
-				If (int1 >= 15 And int1 <= 170) Then
-					TitleCharPerLine = int1
+				If (iCharPerLine >= MinTitleCharPerLine And iCharPerLine <= MaxTitleCharPerLine) Then
+					TitleCharPerLine = iCharPerLine
 				End If
 			End If
 		End If

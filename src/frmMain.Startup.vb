@@ -193,12 +193,12 @@ Partial Friend Class frmMain
 
         EditFont = DefaultFont.Clone
         FontValid = False
-        EditFontName = "Lucida Console"
-        EditFontSize = 10
-        EditFontBold = False
+        EditFontName = DefaultEditFontName
+        EditFontSize = DefaultEditFontSize
+        EditFontBold = DefaultEditFontBold
 
-        TitleMaxLines = 6
-        TitleCharPerLine = 55
+        TitleMaxLines = DefaultTitleMaxLines
+        TitleCharPerLine = DefaultTitleCharPerLine
         TitleC = 1
         TitleAS = 1
         TitleTS = 1
@@ -209,15 +209,15 @@ Partial Friend Class frmMain
         FilterSpaces = 1
         FilterItems = 1
         FilterHangingItems = 1
-        FilterIdleMsec = 10000 ' ten seconds idle
+        FilterIdleMsec = FILTER_IDLE_MSEC_DEFAULT ' ten seconds idle
 
         ' this dimension and this scaling from the title dims
-        EditFontScale = 1 ' Not set for upgrades
-        EditDimLines = 60
+        EditFontScale = DefaultEditFontScale ' Not set for upgrades
+        EditDimLines = DefaultEditDimLines
         ' Five rows (0 to 4) for each line, with line indices 0 to EditDimLines; MayReDimEditLines
         ' grows it from here.
         ReDim EditLineData(4, EditDimLines)
-        ParagraphDimLines = 60
+        ParagraphDimLines = DefaultParagraphDimLines
 
         If BugSwitch Then Bug("DefaultGlobals: FilterAuto " & FilterAuto & " FilterReturns " & FilterReturns & " FilterSpaces " & FilterSpaces & " FilterHangingItems " & FilterHangingItems & " FilterItems " & FilterItems)
 
@@ -225,14 +225,14 @@ Partial Friend Class frmMain
         ClickButton = 0
         StickyColumn = -1
         SpaceyColumn = -1
-        ClickMode = 0
+        ClickMode = cmNone
 
-        MarginLTRB = 5
+        MarginLTRB = DefaultMarginLTRB
 
         ParseValid = False
 
         ctlEdit1.ClearUndo()
-        IndentColumn = 4
+        IndentColumn = DefaultIndentColumn
         HangingIndent = 0
 
         LastUserName = ""
@@ -284,10 +284,10 @@ Partial Friend Class frmMain
 
         EditLastFilename = GetSetting(My.Application.Info.Title, "Settings", "EditLastFilename", EditLastFilename)
 
-        ' The font and TitleMaxLines fall back to fixed literals rather than the current globals.
-        EditFontName = GetSetting(My.Application.Info.Title, "Settings", "EditFontName", "Lucida Console")
-        EditFontSize = CInt(GetSetting(My.Application.Info.Title, "Settings", "EditFontSize", 10))
-        EditFontBold = CBool(GetSetting(My.Application.Info.Title, "Settings", "EditFontBold", False))
+        ' The font and TitleMaxLines fall back to their defaults rather than the current globals.
+        EditFontName = GetSetting(My.Application.Info.Title, "Settings", "EditFontName", DefaultEditFontName)
+        EditFontSize = CInt(GetSetting(My.Application.Info.Title, "Settings", "EditFontSize", DefaultEditFontSize))
+        EditFontBold = CBool(GetSetting(My.Application.Info.Title, "Settings", "EditFontBold", DefaultEditFontBold))
 
         FilterAuto = CInt(GetSetting(My.Application.Info.Title, "Settings", "FilterAuto", CStr(FilterAuto)))
         FilterPrompt = CInt(GetSetting(My.Application.Info.Title, "Settings", "FilterPrompt", CStr(FilterPrompt)))
@@ -297,7 +297,7 @@ Partial Friend Class frmMain
         FilterItems = CInt(GetSetting(My.Application.Info.Title, "Settings", "FilterItems", CStr(FilterItems)))
         FilterIdleMsec = CInt(GetSetting(My.Application.Info.Title, "Settings", "FilterIdleMsec", CStr(FilterIdleMsec)))
 
-        TitleMaxLines = CInt(GetSetting(My.Application.Info.Title, "Settings", "TitleMaxLines", "6"))
+        TitleMaxLines = CInt(GetSetting(My.Application.Info.Title, "Settings", "TitleMaxLines", DefaultTitleMaxLines))
         TitleCharPerLine = CInt(GetSetting(My.Application.Info.Title, "Settings", "TitleCharPerLine", CStr(TitleCharPerLine)))
 
 

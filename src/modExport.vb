@@ -489,7 +489,7 @@ Module modExport
                     iSlateError = 2
                     iSlateErrorLine = lsLines.Count - iStr + 1
                 End If
-            ElseIf (iActualRight > (rBitmap.Width - rBitmap.Width \ EXPORT_PREVIEW_COUNT_DEFAULT)) Then
+            ElseIf (iActualRight > (rBitmap.Width - rBitmap.Width \ 10)) Then
                 If (iSlateError = 0) Then
                     iSlateError = 1
                     iSlateErrorLine = lsLines.Count - iStr + 1
