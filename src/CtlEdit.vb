@@ -489,7 +489,7 @@ SetFontExit:
     ' log undo changes to edit text... one-step undo
     Public Sub SetUndo(ByRef uName As String)
         If BugSwitch And 1 Then Bug("SetUndo " & uName & ": SelectStart " & SelectStart & " SelectLength " & SelectLength & " FileDirty " & EditFileDirty)
-        If uName = "Can't Undo" Then
+        If uName = unNone Then
             'reset undo name to clear edit undo menu
             ClearUndo()
             Exit Sub
@@ -512,9 +512,9 @@ SetFontExit:
         UndoSelectLength = 0
         UndoFileDirty = False
         UndoFileUnfiltered = False
-        UndoName = "Can't Undo"
+        UndoName = unNone
         bIsRedo = False
-        frmMain.mnuEditUndo.Text = "Can't Undo"
+        frmMain.mnuEditUndo.Text = unNone
         frmMain.mnuEditUndo.Enabled = False
     End Sub
     ''' <summary>
@@ -523,7 +523,7 @@ SetFontExit:
     ''' replaces the selection.
     ''' </summary>
     Public Sub DoEditUndo()
-        If Not UndoName = "Can't Undo" Then
+        If Not UndoName = unNone Then
             If BugSwitch And 1 Then Bug("DoEditUndo " & UndoName & ": UndoSelectStart " & UndoSelectStart & " UndoSelectLength " & UndoSelectLength & " UndoFileDirty " & UndoFileDirty)
             UndoClosed = True
             Dim tempEditText As String = EditText
@@ -565,9 +565,9 @@ SetFontExit:
         Dim lenText As Integer
         lenText = Len(clipText)
         If lenText > 0 Then
-            SetUndo("Paste")
+            SetUndo(unPaste)
             If SelectStart > 0 And SelectLength > 0 Then EditDeleteSelection()
-            EditInsertChars(clipText, "Paste")
+            EditInsertChars(clipText, unPaste)
             If Not EditFileDirty Then EditFileDirty = True : frmMain.UpdateFilename()
             ResetFilterIdle()
             ParseValid = False
@@ -584,7 +584,7 @@ SetFontExit:
     Public Sub DoEditCut()
         Bugp(12292, "DoEditCut")
         If SelectStart > 0 And SelectLength > 0 Then
-            SetUndo("Cut")
+            SetUndo(unCut)
             My.Computer.Clipboard.Clear()
             My.Computer.Clipboard.SetText(Mid$(EditText, SelectStart, SelectLength))
             EditDeleteSelection()
@@ -730,7 +730,7 @@ SetFontExit:
         End Select
         MayProcessHotKeyDown = KeyCode = System.Windows.Forms.Keys.None
     End Function
-    Public Sub EditInsertChars(ByRef char_Renamed As String, Optional ByVal uName As String = "Typing")
+    Public Sub EditInsertChars(ByRef char_Renamed As String, Optional ByVal uName As String = unTyping)
         ' Consecutive keystrokes share one undo step. A new snapshot is taken only when the last
         ' step was not Typing, was closed by caret movement, a click or an undo, or is in the redo
         ' state. A paste inserts under the Paste step that DoEditPaste has just taken.
@@ -763,10 +763,10 @@ SetFontExit:
     Public Sub EditBackspaceChar()
         Dim lenBack As Integer
         If SelectLength Then
-            If bIsRedo Or Not UndoName = "Typing" Or (UndoName = "Typing" And UndoClosed) Then SetUndo("Delete")
+            If bIsRedo Or Not UndoName = unTyping Or (UndoName = unTyping And UndoClosed) Then SetUndo(unDelete)
             EditDeleteSelection()
         Else 'no select length, backspace one char
-            If bIsRedo Or Not UndoName = "Typing" Or (UndoName = "Typing" And UndoClosed) Then SetUndo("Typing")
+            If bIsRedo Or Not UndoName = unTyping Or (UndoName = unTyping And UndoClosed) Then SetUndo(unTyping)
             If SelectStart = 1 Then Exit Sub
             Dim sNewText1, sNewText2 As String
             lenBack = 1
@@ -797,10 +797,10 @@ SetFontExit:
     End Sub
     Public Sub EditDeleteChar()
         If SelectLength Then
-            If bIsRedo Or Not UndoName = "Typing" Or (UndoName = "Typing" And UndoClosed) Then SetUndo("Delete")
+            If bIsRedo Or Not UndoName = unTyping Or (UndoName = unTyping And UndoClosed) Then SetUndo(unDelete)
             EditDeleteSelection()
         Else 'no select length, delete one char
-            If bIsRedo Or Not UndoName = "Typing" Or (UndoName = "Typing" And UndoClosed) Then SetUndo("Typing")
+            If bIsRedo Or Not UndoName = unTyping Or (UndoName = unTyping And UndoClosed) Then SetUndo(unTyping)
             If SelectStart > EditTextLength Then Exit Sub
             Dim sNewText1, sNewText2 As String
             Dim lenDel As Integer
@@ -1023,7 +1023,7 @@ SetFontExit:
             'insert fields from iStartLine+1 to EditLineCount-1 down to iStartLine+2 to EditLineCount
             If iStartLine < EditLineCount - 1 Then
                 For line = EditLineCount To iStartLine + 2 Step -1
-                    For lineShift = 0 To 3
+                    For lineShift = 0 To ldNumFields - 1
                         EditLineData(lineShift, line) = EditLineData(lineShift, line - 1)
                     Next lineShift
                 Next line
@@ -1110,7 +1110,7 @@ SetFontExit:
             StickyColumn = -1
             PlaceInsertionPoint(ClickX, ClickY)
         End If
-        If Not UndoName = "Typing" Then UndoClosed = True
+        If Not UndoName = unTyping Then UndoClosed = True
     End Sub
     ''' <summary>
     ''' Selects the word run, or when both neighbours are whitespace the whitespace run, around the
@@ -1195,7 +1195,7 @@ SetFontExit:
         End If
         ClickButton = 0
         ClickMode = cmNone
-        If Not UndoName = "Typing" Then UndoClosed = True
+        If Not UndoName = unTyping Then UndoClosed = True
     End Sub
     Public Sub SetupScroll()
         If EditLineCount > EditVisLines Then

@@ -392,7 +392,7 @@ Friend Class frmExport
         ' refreshed.
         Dim iPara As Integer = CInt(frmMain.GetPreviousParagraph(SelectStart))
         If iPara <> -1 Then
-            frmMain.ctlEdit1.SetInsertionPoint(EditLineData(1, iPara), -1, -1)
+            frmMain.ctlEdit1.SetInsertionPoint(EditLineData(ldStart, iPara), -1, -1)
             SetPreviousNextEnables()
             RedrawVideoPreview()
         End If
@@ -403,7 +403,7 @@ Friend Class frmExport
 
         Dim iPara As Integer = CInt(frmMain.GetNextParagraph(SelectStart))
         If iPara <> -1 Then
-            frmMain.ctlEdit1.SetInsertionPoint(EditLineData(1, iPara), -1, -1)
+            frmMain.ctlEdit1.SetInsertionPoint(EditLineData(ldStart, iPara), -1, -1)
             SetPreviousNextEnables()
             RedrawVideoPreview()
         End If
@@ -899,10 +899,10 @@ Friend Class frmExport
             frmMain.ctlEdit1.GetColumnLine(SelectStart, iColumn, iCurLine)
             iStartLine = iCurLine
             iEndLine = iCurLine
-            ' This walks back while bit 2 of EditLineData(3, line) is set, then forward from the
+            ' This walks back while ldFlagPar of EditLineData(ldFlags, line) is set, then forward from the
             ' start, to collect the lines of the paragraph under the caret.
             For iLine = iCurLine To 0 Step -1
-                If (EditLineData(3, iLine) And 2) Then
+                If (EditLineData(ldFlags, iLine) And ldFlagPar) Then
                     iStartLine = iLine
                 Else
                     Exit For
@@ -911,7 +911,7 @@ Friend Class frmExport
             iEndLine = iStartLine
             If iStartLine + 1 <= EditLineCount - 1 Then
                 For iLine = iStartLine + 1 To EditLineCount - 1
-                    If (EditLineData(3, iLine) And 2) Then
+                    If (EditLineData(ldFlags, iLine) And ldFlagPar) Then
                         iEndLine = iLine
                     Else
                         Exit For
@@ -924,9 +924,9 @@ Friend Class frmExport
                 Dim lnLength As Integer
                 Dim sLine As String
                 For ln = iStartLine To iEndLine
-                    lnOffset = EditLineData(1, ln)
-                    lnLength = EditLineData(2, ln)
-                    ' Mid$ is 1-based, so the offsets in EditLineData(1, ..) are used as 1-based
+                    lnOffset = EditLineData(ldStart, ln)
+                    lnLength = EditLineData(ldLength, ln)
+                    ' Mid$ is 1-based, so the offsets in EditLineData(ldStart, ..) are used as 1-based
                     ' positions.
                     sLine = Mid$(EditText, lnOffset, lnLength)
                     lsLines.Add(sLine)

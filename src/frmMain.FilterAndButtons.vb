@@ -16,9 +16,9 @@ Partial Friend Class frmMain
         Dim retval As Integer
         Dim lNeedBreak As Boolean
 
-        If (ParseMode = 3) And (JustifyMode = 2) And (LineCount >= JustifyFirstLine) And (LineCount <= JustifyLastLine) Then
+        If (ParseMode = pmJustify) And (JustifyMode = jmIndent) And (LineCount >= JustifyFirstLine) And (LineCount <= JustifyLastLine) Then
             iWrapWidth = TitleCharPerLine - IndentColumn
-        ElseIf (ParseMode = 1) And FilterItems And FilterHangingItems And (HangingIndent > 0) And (LineCount > ItemFirstLine) Then
+        ElseIf (ParseMode = pmFilter) And FilterItems And FilterHangingItems And (HangingIndent > 0) And (LineCount > ItemFirstLine) Then
             iWrapWidth = TitleCharPerLine - HangingIndent
         Else
             iWrapWidth = TitleCharPerLine
@@ -78,7 +78,7 @@ Partial Friend Class frmMain
 
     ''' <summary>
     ''' Acts only at the very start of a line, with no word yet, on the first line or after a
-    ''' line that ended in a return (bit 16). Returns 1 when a return was inserted.
+    ''' line that ended in a return (ldFlagReturn). Returns 1 when a return was inserted.
     ''' </summary>
     Private Function MayBreakItemLine() As Integer 'PAR_BREAK
         '2 functions:  1) prevent dropped items on consecutive lines.
@@ -93,7 +93,7 @@ Partial Friend Class frmMain
 
         If LineCount = 0 Then
             bAtPARBreak = True
-        ElseIf (EditLineData(3, LineCount - 1) And 16) <> FALSE Then
+        ElseIf (EditLineData(ldFlags, LineCount - 1) And ldFlagReturn) <> FALSE Then
             bAtPARBreak = True
         End If
 
@@ -204,7 +204,7 @@ Partial Friend Class frmMain
             NextChar = pChar
         Loop
 
-        If (ParseMode = 1 And (FilterSpaces Or (FilterItems And FilterHangingItems))) Or (ParseMode = 3 And (LineCount >= JustifyFirstLine) And (LineCount <= JustifyLastLine)) Then
+        If (ParseMode = pmFilter And (FilterSpaces Or (FilterItems And FilterHangingItems))) Or (ParseMode = pmJustify And (LineCount >= JustifyFirstLine) And (LineCount <= JustifyLastLine)) Then
             If CharStart = LineStart Then 'a filtered WS at LineStart is always skipped
                 SpliceEditText(CharStart, CharCount - CharStart)
             ElseIf (CharCount - CharStart) > 1 Then 'else skip all but 1 WS
@@ -241,7 +241,7 @@ Partial Friend Class frmMain
         End If
         CREnd = CharCount 'note: CREnd is in past - CharCount has advanced 1 char!
         Dim retval = 1 'default: use code at bottom
-        If (ParseMode = 1) And (FilterReturns) Then
+        If (ParseMode = pmFilter) And (FilterReturns) Then
 
             'are we really filtering these returns?
             Dim CRPrevChar As String
@@ -266,7 +266,7 @@ Partial Friend Class frmMain
             'if first of line is a CR and prev line is PAR then lock in place
             'OR this is the only line in the paragraph
             If (LineCount > 0) And bIsPrevCR Then
-                bAbovePAR = (EditLineData(3, LineCount - 1) And 2) <> FALSE
+                bAbovePAR = (EditLineData(ldFlags, LineCount - 1) And ldFlagPar) <> FALSE
             Else
                 bAbovePAR = False
             End If
@@ -373,7 +373,7 @@ Partial Friend Class frmMain
             CharCount = CharCount + 1
 
             'replace TAB and NBSP with SPACE to maintain PAR_BREAK offsets
-            If ParseMode = 1 Then
+            If ParseMode = pmFilter Then
                 ' A tab or no-break space is overwritten with a single space in EditText. The
                 ' length stays the same, so stored offsets stay valid.
                 If (pChar = pTab()) Or (pChar = pNBSpace()) Then
@@ -418,33 +418,33 @@ Partial Friend Class frmMain
     End Sub
 
     ''' <summary>
-    ''' EditLineData(1, line) is the line's start in EditText, (2, line) its length, and (3,
-    ''' line) the flag bits named below.
+    ''' EditLineData(ldStart, line) is the line's start in EditText, (ldLength, line) its length,
+    ''' and (ldFlags, line) the flag bits named below.
     ''' </summary>
     Public Sub TraceLine(ByRef msg As String, ByRef line As Integer)
         Dim bits As Integer
-        Dim Work As String
+        Dim sTrace As String
 
-        Work = msg & LeadingDigitsString(line, 3, "0", False) & pQuote()
-        Work = Work & Mid(EditText, EditLineData(1, line), EditLineData(2, line)) & pQuote()
+        sTrace = msg & LeadingDigitsString(line, 3, "0", False) & pQuote()
+        sTrace = sTrace & Mid(EditText, EditLineData(ldStart, line), EditLineData(ldLength, line)) & pQuote()
 
-        bits = EditLineData(3, line)
-        If (bits And 16) <> FALSE Then
-            Work = Work & " <CRLF>"
+        bits = EditLineData(ldFlags, line)
+        If (bits And ldFlagReturn) <> FALSE Then
+            sTrace = sTrace & " <CRLF>"
         End If
-        If (bits And 2) <> FALSE Then
-            Work = Work & " <PAR>"
+        If (bits And ldFlagPar) <> FALSE Then
+            sTrace = sTrace & " <PAR>"
         End If
-        If (bits And 4) <> FALSE Then
-            Work = Work & " <CUR>"
+        If (bits And ldFlagParCur) <> FALSE Then
+            sTrace = sTrace & " <CUR>"
         End If
-        If (bits And 8) <> FALSE Then
-            Work = Work & " <LIM>"
+        If (bits And ldFlagParLimit) <> FALSE Then
+            sTrace = sTrace & " <LIM>"
         End If
-        If (bits And 32) <> FALSE Then
-            Work = Work & " <EOF>"
+        If (bits And ldFlagEOF) <> FALSE Then
+            sTrace = sTrace & " <EOF>"
         End If
-        Bug(Work)
+        Bug(sTrace)
     End Sub
 
     ''' <summary>
@@ -464,7 +464,7 @@ Partial Friend Class frmMain
             UpdateTiming()
         End If
 
-        If ParseMode = 0 Then
+        If ParseMode = pmRefresh Then
             If Not ParseValid Then
                 Bugp(12292, "tmrPreviewTimer -> RedrawEditText")
                 RedrawEditText()
@@ -717,10 +717,10 @@ Partial Friend Class frmMain
                 'case handled in rolReset.click
             Case 10 'Prev
                 btnPrevious_Click()
-                ClickMode = 0
+                ClickMode = cmNone
             Case 11 'Next
                 btnNext_Click()
-                ClickMode = 0
+                ClickMode = cmNone
         End Select
     End Sub
     Private Sub rolSizeUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rolSizeUp.Click
@@ -782,17 +782,17 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub btnLeft_Click()
-        JustifySelectedText(EditText, 0)
+        JustifySelectedText(EditText, jmLeft)
         ctlEdit1.Focus()
     End Sub
 
     Private Sub btnCenter_Click()
-        JustifySelectedText(EditText, 1)
+        JustifySelectedText(EditText, jmCenter)
         ctlEdit1.Focus()
     End Sub
 
     Private Sub btnIndent_Click()
-        JustifySelectedText(EditText, 2)
+        JustifySelectedText(EditText, jmIndent)
         ctlEdit1.Focus()
     End Sub
     Private Sub btnPrevious_Click()
@@ -800,7 +800,7 @@ Partial Friend Class frmMain
         Dim iFirstLine As Integer
         iFirstLine = GetPreviousParagraph(SelectStart)
         If iFirstLine <> -1 Then
-            ctlEdit1.SetInsertionPoint(EditLineData(1, iFirstLine), -1, -1)
+            ctlEdit1.SetInsertionPoint(EditLineData(ldStart, iFirstLine), -1, -1)
             SetPreviousNextEnables()
         End If
         ctlEdit1.Focus()
@@ -816,7 +816,7 @@ Partial Friend Class frmMain
                 iSpanLines = EditVisLines
             End If
             iLastLine = CurrentParagraphTopLine + iSpanLines
-            ctlEdit1.SetInsertionPoint(EditLineData(1, iFirstLine), 1, iLastLine) 'BOL-Para
+            ctlEdit1.SetInsertionPoint(EditLineData(ldStart, iFirstLine), 1, iLastLine) 'BOL-Para
             SetPreviousNextEnables()
         End If
         ctlEdit1.Focus()
@@ -862,7 +862,7 @@ Partial Friend Class frmMain
 
         'backup twice to get out of current paragraph
         For lineCursor = thisLine To 0 Step -1
-            If (EditLineData(3, lineCursor) And 2) = FALSE Then
+            If (EditLineData(ldFlags, lineCursor) And ldFlagPar) = FALSE Then
                 lineA = lineCursor
                 Exit For
             End If
@@ -870,7 +870,7 @@ Partial Friend Class frmMain
         If lineA > 0 Then
             'backup to first line of prior paragraph
             For lineCursor = lineA To 0 Step -1
-                If (EditLineData(3, lineCursor) And 2) <> FALSE Then
+                If (EditLineData(ldFlags, lineCursor) And ldFlagPar) <> FALSE Then
                     lineB = lineCursor
                     Exit For
                 End If
@@ -882,7 +882,7 @@ Partial Friend Class frmMain
         If lineB > 0 Then
             'backup to beginning of prior paragraph
             For lineCursor = lineB To 0 Step -1
-                If (EditLineData(3, lineCursor) And 2) = FALSE Then
+                If (EditLineData(ldFlags, lineCursor) And ldFlagPar) = FALSE Then
                     lineC = lineCursor + 1 'prev line full with limit cut
                     Exit For
                 Else

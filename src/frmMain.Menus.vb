@@ -16,13 +16,12 @@ Partial Friend Class frmMain
         ' Find next "paragraph," with contiguous non-empty text lines
         Dim iRow As Integer
         Dim iCol As Integer
-        Dim rowTop, rowBot As Integer
-        Dim idxLast As Integer
-        Dim idxSpace, idxText As Integer
+        Dim idxGap As Integer
+        Dim idxTop, idxBottom As Integer
         Dim idx As Integer
 
-        ' Returns the top line of the next run of lines whose flag bit 2 is set in EditLineData(3,
-        ' n), or -1 if there is none. It also sets CurrentParagraphTopLine and
+        ' Returns the top line of the next run of lines whose ldFlagPar is set in
+        ' EditLineData(ldFlags, n), or -1 if there is none. It also sets CurrentParagraphTopLine and
         ' CurrentParagraphBotLine, but the two early exits below leave them unchanged.
         GetNextParagraph = -1
 
@@ -33,48 +32,48 @@ Partial Friend Class frmMain
         ' No paragraph can follow when posn is already on the last line.
         If iRow = EditLineCount - 1 Then Exit Function
 
-        ' First find a line at or after the caret row with bit 2 clear. This skips the run the
+        ' First find a line at or after the caret row with ldFlagPar clear. This skips the run the
         ' caret is in, so the caret's own paragraph is never returned.
-        idxLast = -1
+        idxGap = -1
         For idx = iRow To EditLineCount - 1
-            If (EditLineData(3, idx) And 2) = 0 Then
-                idxLast = idx
+            If (EditLineData(ldFlags, idx) And ldFlagPar) = 0 Then
+                idxGap = idx
                 Exit For
             End If
         Next idx
 
         ' The first flagged line after that gap is the paragraph top. It stays -1 when the gap
         ' runs to the end of the text.
-        idxSpace = -1
-        If Not idxLast = -1 And idxLast < EditLineCount - 1 Then
-            For idx = idxLast To EditLineCount - 1
-                If Not (EditLineData(3, idx) And 2) = 0 Then
-                    idxSpace = idx
+        idxTop = -1
+        If Not idxGap = -1 And idxGap < EditLineCount - 1 Then
+            For idx = idxGap To EditLineCount - 1
+                If Not (EditLineData(ldFlags, idx) And ldFlagPar) = 0 Then
+                    idxTop = idx
                     Exit For
                 End If
             Next idx
         End If
 
         ' The bottom is the line before the next unflagged line. A top on the last line gives a
-        ' one-line paragraph. Example: six lines, caret on row 1, bit 2 for rows 1..5 = set,
-        ' clear, set, set, clear gives idxLast 2, top 3, bottom 4, and returns 3.
-        idxText = idxSpace
-        If Not idxSpace = -1 And idxSpace < EditLineCount - 1 Then
-            For idx = idxSpace To EditLineCount - 1
-                If (EditLineData(3, idx) And 2) = 0 Then
-                    idxText = idx - 1
+        ' one-line paragraph. Example: six lines, caret on row 1, ldFlagPar for rows 1..5 = set,
+        ' clear, set, set, clear gives a gap at 2, top 3, bottom 4, and returns 3.
+        idxBottom = idxTop
+        If Not idxTop = -1 And idxTop < EditLineCount - 1 Then
+            For idx = idxTop To EditLineCount - 1
+                If (EditLineData(ldFlags, idx) And ldFlagPar) = 0 Then
+                    idxBottom = idx - 1
                     Exit For
                 End If
                 ' Holds the last flagged line scanned, so a paragraph that runs to the end of the
                 ' text ends on the last line.
-                idxText = idx
+                idxBottom = idx
             Next idx
         End If
 
-        CurrentParagraphTopLine = idxSpace
-        CurrentParagraphBotLine = idxText
+        CurrentParagraphTopLine = idxTop
+        CurrentParagraphBotLine = idxBottom
 
-        GetNextParagraph = idxSpace
+        GetNextParagraph = idxTop
 
     End Function
     '================================================================
@@ -148,7 +147,7 @@ Partial Friend Class frmMain
             result = MsgBoxResult.Yes
         End If
         ctlEdit1.Focus()
-        ClickMode = 3
+        ClickMode = cmButton
 
     End Sub
 
@@ -548,7 +547,7 @@ ExitSub:
         End If
         FileSaveAsDialog = result
         ctlEdit1.Focus()
-        ClickMode = 3
+        ClickMode = cmButton
         Bugp(16384, "< FileSaveAsDialog")
     End Function
 

@@ -129,7 +129,7 @@ Partial Friend Class frmMain
 	End Sub
 	
 	Public Sub ParseEditText(ByRef txt As String)
-		ParseAll(txt, 0)
+		ParseAll(txt, pmRefresh)
 		ctlEdit1.SetupScroll()
 		ParseValid = True
 	End Sub
@@ -139,12 +139,12 @@ Partial Friend Class frmMain
 
 		Cursor = System.Windows.Forms.Cursors.WaitCursor
 		ctlEdit1.SetMousePointer(System.Windows.Forms.Cursors.WaitCursor)
-		ctlEdit1.SetUndo("Apply Filter")
+		ctlEdit1.SetUndo(unFilter)
 
 		iCursorPosition = SelectStart
 
 		OutputText = ""
-		ParseAll(txt, 1)
+		ParseAll(txt, pmFilter)
 		' The filtered text can be shorter than the original, so the cursor is clamped to its end,
 		' after its last character.
 		If (iCursorPosition > OutputText.Length + 1) Then
@@ -171,7 +171,7 @@ Partial Friend Class frmMain
 
 	Public Sub ExportText(ByVal txt As String)
 		lsParagraphs = New List(Of String)
-		ParseAll(txt, 2)
+		ParseAll(txt, pmExport)
 		ParseValid = True
 	End Sub
 
@@ -187,11 +187,11 @@ Partial Friend Class frmMain
 		Cursor = Cursors.WaitCursor
 		ctlEdit1.SetMousePointer(Cursors.WaitCursor)
 		If jm = jmLeft Then
-			ctlEdit1.SetUndo("Justify Left")
+			ctlEdit1.SetUndo(unJustifyLeft)
 		ElseIf jm = jmCenter Then
-			ctlEdit1.SetUndo("Justify Center")
+			ctlEdit1.SetUndo(unJustifyCenter)
 		ElseIf jm = jmIndent Then
-			ctlEdit1.SetUndo("Justify Indent")
+			ctlEdit1.SetUndo(unJustifyIndent)
 		End If
 		ctlEdit1.GetColumnLine(SelectStart, llColumn, llLine)
 		JustifyFirstLine = llLine
@@ -201,7 +201,7 @@ Partial Friend Class frmMain
 		JustifyLastLine = llLine
 		OutputText = ""
 		JustifyMode = jm
-		ParseAll(txt, 3)
+		ParseAll(txt, pmJustify)
 		ctlEdit1.SetEditText(OutputText, SelectStart, 0)
 		ParseValid = False
 		RedrawEditText()
@@ -241,21 +241,21 @@ Partial Friend Class frmMain
 			ParseParagraph()
 
 			If (ParagraphLineCount > 0) Then
-				' Bit 4 marks every line of the paragraph that holds the cursor and is cleared on
+				' ldFlagParCur marks every line of the paragraph that holds the cursor and is cleared on
 				' all other paragraphs. The last paragraph holds it up to the end of the text.
 				If (SelectStart >= ParagraphStart And (SelectStart < ParagraphEnd Or NextChar = "")) Then
 					For i As Integer = ParagraphFirstLine To ParagraphLastLine
-						EditLineData(ldFlags, i) = EditLineData(ldFlags, i) Or 4
+						EditLineData(ldFlags, i) = EditLineData(ldFlags, i) Or ldFlagParCur
 					Next
 					CurrentParagraphNumber = ParagraphCount
 				Else
 					For i As Integer = ParagraphFirstLine To ParagraphLastLine
-						EditLineData(ldFlags, i) = EditLineData(ldFlags, i) And Not 4
+						EditLineData(ldFlags, i) = EditLineData(ldFlags, i) And Not ldFlagParCur
 					Next
 				End If
 				ParagraphCount = ParagraphCount + 1
 			End If
-		Loop Until ((EditLineData(ldFlags, LineCount - 1) And &H20) <> 0)
+		Loop Until ((EditLineData(ldFlags, LineCount - 1) And ldFlagEOF) <> 0)
 		If (EditLineData(ldStart, 0) <> 1) Then
 			Bug("***** WARNING ***** ParseAll Exit Error 1: ********** EditLineData(ldStart, 0) " & EditLineData(ldStart, 0))
 		End If
@@ -289,11 +289,11 @@ Partial Friend Class frmMain
 			EndOfPara = False
 
 			If (LineStart <> LineEnd) Then
-				' A line past TitleMaxLines gets 10, which is the plain title value 2 plus bit 8.
+				' A line past TitleMaxLines also gets ldFlagParLimit.
 				If (ParagraphLineCount + 1 > TitleMaxLines) Then
-					EditLineData(ldFlags, LineCount) = 10
+					EditLineData(ldFlags, LineCount) = ldFlagPar Or ldFlagParLimit
 				Else
-					EditLineData(ldFlags, LineCount) = 2
+					EditLineData(ldFlags, LineCount) = ldFlagPar
 				End If
 				ParagraphLineCount = ParagraphLineCount + 1
 				If (ParagraphLineCount = 1) Then
@@ -306,13 +306,13 @@ Partial Friend Class frmMain
 			End If
 			' CharCount has moved past LineEnd only when a line break was consumed after the text.
 			If (CharCount <> LineEnd) Then
-				EditLineData(ldFlags, LineCount) = EditLineData(ldFlags, LineCount) Or &H10s 'Apend ltEndOfLine
+				EditLineData(ldFlags, LineCount) = EditLineData(ldFlags, LineCount) Or ldFlagReturn
 				EndOfLine = True
 			End If
 			' The end-of-file bit is set only on a line with no break and no remaining input.
 			' ParseAll stops on this bit.
 			If (EndOfLine = False And NextChar = "") Then
-				EditLineData(ldFlags, LineCount) = EditLineData(ldFlags, LineCount) Or &H20s 'Apend ltEndOfFile
+				EditLineData(ldFlags, LineCount) = EditLineData(ldFlags, LineCount) Or ldFlagEOF
 				EndOfPara = True
 			End If
 
