@@ -99,7 +99,7 @@ Public Class RolloverControl
 
     Public Property Over() As Integer
         Get
-            If (m_iFlags And 1) Then
+            If (m_iFlags And bfOver) Then
                 Over = 1
             Else
                 Over = 0
@@ -110,11 +110,11 @@ Public Class RolloverControl
             ' Hover is set only when the bit is off and bit 32 is clear. So the timer start time
             ' is taken only on the change from 0 to 1. Moving the mouse while hover is already on
             ' does not push the timeout back.
-            If ((Value = 0) = False And (m_iFlags And 32) = False And (m_iFlags And 1) = False) Then
-                m_iFlags = m_iFlags Or 1
+            If ((Value = 0) = False And (m_iFlags And bfNoOver) = False And (m_iFlags And bfOver) = False) Then
+                m_iFlags = m_iFlags Or bfOver
                 SetTimerOver()
-            ElseIf (Value = 0 And (m_iFlags And 1)) Then
-                m_iFlags = m_iFlags And (Not 1)
+            ElseIf (Value = 0 And (m_iFlags And bfOver)) Then
+                m_iFlags = m_iFlags And (Not bfOver)
                 ClearTimerOver()
             End If
             MayInvalidate()
@@ -123,17 +123,17 @@ Public Class RolloverControl
 
     Public Property Down() As Integer
         Get
-            If (m_iFlags And 2) Then
+            If (m_iFlags And bfDown) Then
                 Down = 1
             Else
                 Down = 0
             End If
         End Get
         Set(ByVal Value As Integer)
-            If ((Value = 0) = False And (m_iFlags And 2) = False) Then
-                m_iFlags = m_iFlags Or 2
-            ElseIf (Value = 0 And (m_iFlags And 2)) Then
-                m_iFlags = m_iFlags And (Not 2)
+            If ((Value = 0) = False And (m_iFlags And bfDown) = False) Then
+                m_iFlags = m_iFlags Or bfDown
+            ElseIf (Value = 0 And (m_iFlags And bfDown)) Then
+                m_iFlags = m_iFlags And (Not bfDown)
             End If
             MayInvalidate()
         End Set
@@ -141,7 +141,7 @@ Public Class RolloverControl
 
     Public Property Disabled() As Integer
         Get
-            If (m_iFlags And 4) Then
+            If (m_iFlags And bfDisabled) Then
                 Disabled = 1
             Else
                 Disabled = 0
@@ -150,9 +150,9 @@ Public Class RolloverControl
         Set(ByVal Value As Integer)
             ' Any nonzero value counts as true.
             If (Value) Then
-                m_iFlags = m_iFlags Or 4
+                m_iFlags = m_iFlags Or bfDisabled
             Else
-                m_iFlags = m_iFlags And (Not 4)
+                m_iFlags = m_iFlags And (Not bfDisabled)
             End If
             MayInvalidate()
         End Set
@@ -160,7 +160,7 @@ Public Class RolloverControl
 
     Public Property Value() As Integer
         Get
-            If (m_iFlags And 8) Then
+            If (m_iFlags And bfOn) Then
                 Value = 1
             Else
                 Value = 0
@@ -168,9 +168,9 @@ Public Class RolloverControl
         End Get
         Set(ByVal Value As Integer)
             If (Value) Then
-                m_iFlags = m_iFlags Or 8
+                m_iFlags = m_iFlags Or bfOn
             Else
-                m_iFlags = m_iFlags And (Not 8)
+                m_iFlags = m_iFlags And (Not bfOn)
             End If
             MayInvalidate()
         End Set
@@ -466,7 +466,7 @@ Public Class RolloverControl
 
         ' Hover is cleared once more than 1000 ticks have passed since SetTimerOver. Until then
         ' the timer is re-armed and checks again on the next tick.
-        If (GetTickCount - timerStartTicks > 1000) Then
+        If (GetTickCount - timerStartTicks > BTN_ROLLOVER_TIMEOUT) Then
             Over = 0
         Else
             tmrOver.Enabled = True
@@ -489,7 +489,7 @@ Public Class RolloverControl
         Dim drawn As Boolean
         Dim bmp As Bitmap
 
-        bValue = ((m_iFlags And 8) <> 0)
+        bValue = ((m_iFlags And bfOn) <> 0)
         ' Updates the cached m_iState as a side effect, so MayInvalidate compares against the last
         ' painted state.
         m_iState = ButtonFlagsToState(m_iFlags)
@@ -593,15 +593,15 @@ Public Class RolloverControl
             lOffsetY = 0
         End If
 
-        bShowOn = ((m_iFlags And 8) <> 0)
+        bShowOn = ((m_iFlags And bfOn) <> 0)
 
-        ' Colour priority: bottom box, then checked, then disabled (state 3), then the normal
+        ' Colour priority: bottom box, then checked, then disabled (bsDisabled), then the normal
         ' colour. Checked text keeps the on-colour even when the button is also disabled.
         If (rect.Y <> 0) Then
             brushText = New Pen(m_oRwTextBottomColor).Brush
         ElseIf (bShowOn = True) Then
             brushText = New Pen(m_oRwTextOnColor).Brush
-        ElseIf (state = 3) Then
+        ElseIf (state = bsDisabled) Then
             brushText = New Pen(m_oRwTextDisabledColor).Brush
         Else
             brushText = New Pen(m_oRwTextOffColor).Brush
@@ -800,13 +800,13 @@ Public Class RolloverControl
 
     Private Sub ReloadImages()
         Dim state As Integer
-        For state = 0 To 7
+        For state = 0 To bsCount - 1
             m_bmpImage(state) = Nothing
         Next
 
         'Bitmap(s) are at a location on the DRIVE - load them in.
         If (m_sRwPath <> "") Then
-            For state = 0 To 7
+            For state = 0 To bsCount - 1
                 ' Files are named 0 to 7 by state. A .png wins over a .bmp of the same number. A
                 ' file that fails to load leaves its slot empty so Redraw falls back to another
                 ' image.
@@ -825,13 +825,13 @@ Public Class RolloverControl
             Next
         End If
 
-        For state = 0 To 7
+        For state = 0 To bsCount - 1
             m_bmpIconImage(state) = Nothing
         Next
 
         'Bitmap(s) are at a location on the DRIVE - load them in.
         If (m_sRwPath <> "") Then
-            For state = 0 To 7
+            For state = 0 To bsCount - 1
                 ' Icons are read only as .png, from the Icon subfolder.
                 Dim sImage As String = m_sRwPath & "\Icon\" & state & ".png"
 
@@ -864,23 +864,23 @@ Public Class RolloverControl
     ''' </summary>
     Public Function ButtonFlagsToState(ByRef flags As Integer) As Integer
         Dim iRet As Integer
-        If (flags And 8) <> 0 Then
-            If (flags And 4) <> 0 Then
-                iRet = 7
-            ElseIf (flags And 1) <> 0 Then
-                iRet = 5
+        If (flags And bfOn) <> 0 Then
+            If (flags And bfDisabled) <> 0 Then
+                iRet = bsOn + bsDisabled
+            ElseIf (flags And bfOver) <> 0 Then
+                iRet = bsOn + bsOver
             Else
-                iRet = 4
+                iRet = bsOn
             End If
         Else
-            If (flags And 4) <> 0 Then
-                iRet = 3
-            ElseIf (flags And 2) <> 0 Then
-                iRet = 2
-            ElseIf (flags And 1) <> 0 Then
-                iRet = 1
+            If (flags And bfDisabled) <> 0 Then
+                iRet = bsDisabled
+            ElseIf (flags And bfDown) <> 0 Then
+                iRet = bsDown
+            ElseIf (flags And bfOver) <> 0 Then
+                iRet = bsOver
             Else
-                iRet = 0
+                iRet = bsOff
             End If
         End If
         ButtonFlagsToState = iRet

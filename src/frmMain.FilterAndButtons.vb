@@ -608,42 +608,42 @@ Partial Friend Class frmMain
     End Sub
     ''' <summary>
     ''' The order of rolButtons must match the Case numbers in rolButtonsDoClick and the indices
-    ''' 10 and 11 used by SetPreviousNextEnables. ButtonData row 0 holds flags, row 1 the view
-    ''' state derived from them, and row 2 the button behaviour.
+    ''' used by SetPreviousNextEnables. ButtonData row bdFlags holds flags, row bdState the view
+    ''' state derived from them, and row bdSize the button behaviour.
     ''' </summary>
     Public Sub SetupButtonArray()
         'RolButton array is populated by forms load, with the associated RolloverControl pointers
-        rolButtons(0) = rolNew
-        rolButtons(1) = rolOpen
-        rolButtons(2) = rolSave
-        rolButtons(3) = rolSaveAs
-        rolButtons(4) = rolExport
-        rolButtons(5) = rolApply
-        rolButtons(6) = rolLeft
-        rolButtons(7) = rolCenter
-        rolButtons(8) = rolRight
-        rolButtons(9) = rolReset
-        rolButtons(10) = rolPrev
-        rolButtons(11) = rolNext
+        rolButtons(bnNew) = rolNew
+        rolButtons(bnOpen) = rolOpen
+        rolButtons(bnSave) = rolSave
+        rolButtons(bnSaveAs) = rolSaveAs
+        rolButtons(bnPreviewExport) = rolExport
+        rolButtons(bnApply) = rolApply
+        rolButtons(bnLeft) = rolLeft
+        rolButtons(bnCenter) = rolCenter
+        rolButtons(bnIndent) = rolRight
+        rolButtons(bnChangeFont) = rolReset
+        rolButtons(bnPrevious) = rolPrev
+        rolButtons(bnNext) = rolNext
 
         Dim i As Integer
-        For i = 0 To 11
+        For i = 0 To ButtonCount - 1
             rolButtons(i).Index = i
-            If (i = 5) Then
+            If (i = bnApply) Then
                 'Apply on startup (default)
-                ButtonData(0, i) = 16
+                ButtonData(bdFlags, i) = bfNoDisable
             Else
-                ButtonData(0, i) = FALSE
+                ButtonData(bdFlags, i) = bfOff
             End If
-            ' Apply's flag 16 is not one of the bits ButtonFlagsToState tests, so its state is
-            ' 0.
-            ButtonData(1, i) = ButtonFlagsToState(ButtonData(0, i))
-            If (i = 6 Or i = 7 Or i = 8) Then
-                ButtonData(2, i) = FALSE 'Alignments
-            ElseIf (i = 6 Or i = 4 Or i = 10 Or i = 11) Then
-                ButtonData(2, i) = 16 'Export and Nav buttons
+            ' Apply's bfNoDisable is not one of the bits ButtonFlagsToState tests, so its state is
+            ' bsOff.
+            ButtonData(bdState, i) = ButtonFlagsToState(ButtonData(bdFlags, i))
+            If (i = bnLeft Or i = bnCenter Or i = bnIndent) Then
+                ButtonData(bdSize, i) = bsSmall 'Alignments
+            ElseIf (i = bnLeft Or i = bnPreviewExport Or i = bnPrevious Or i = bnNext) Then
+                ButtonData(bdSize, i) = bsLarge 'Export and Nav buttons
             Else
-                ButtonData(2, i) = 8 'Other buttons are trigger (Down, Up)
+                ButtonData(bdSize, i) = bsMedium 'Other buttons are trigger (Down, Up)
             End If
         Next i
     End Sub
@@ -661,23 +661,23 @@ Partial Friend Class frmMain
         rolButtons(Index).Value = VB.IIf(newFlag, 1, 0)
     End Sub
     ''' <summary>
-    ''' Bits 4, 2 and 1 give states 3, 2 and 1 in that priority, or 0 if none is set; bit 8 adds
-    ''' 4. E.g. flags 10 (8 + 2) give 6.
+    ''' bfDisabled, bfDown and bfOver give bsDisabled, bsDown and bsOver in that priority, or bsOff
+    ''' if none is set; bfOn adds bsOn. E.g. flags 10 (8 + 2) give 6.
     ''' </summary>
     Function ButtonFlagsToState(ByRef flags As Integer) As Integer
         'state = View state
         Dim state As Integer
-        If (flags And 4) <> FALSE Then
-            state = 3
-        ElseIf (flags And 2) <> FALSE Then
-            state = 2
-        ElseIf (flags And 1) <> FALSE Then
-            state = 1
+        If (flags And bfDisabled) <> FALSE Then
+            state = bsDisabled
+        ElseIf (flags And bfDown) <> FALSE Then
+            state = bsDown
+        ElseIf (flags And bfOver) <> FALSE Then
+            state = bsOver
         Else
-            state = 0
+            state = bsOff
         End If
-        If (flags And 8) <> FALSE Then
-            state = state + 4
+        If (flags And bfOn) <> FALSE Then
+            state = state + bsOn
         End If
         ButtonFlagsToState = state
     End Function
@@ -695,30 +695,30 @@ Partial Friend Class frmMain
     Private Sub rolButtonsDoClick(ByRef Index As Short)
         'activate rolButton (may be placed in a different execution context
         Select Case Index
-            Case 0 'New
+            Case bnNew 'New
                 btnNew_Click()
-            Case 1 'Open
+            Case bnOpen 'Open
                 btnOpen_Click()
-            Case 2 'Save
+            Case bnSave 'Save
                 btnSave_Click()
-            Case 3 'Save as
+            Case bnSaveAs 'Save as
                 btnSaveAs_Click()
-            Case 4 'Export
+            Case bnPreviewExport 'Export
                 btnPreviewExport_Click()
-            Case 5 'Apply
+            Case bnApply 'Apply
                 DoApplyFilter()
-            Case 6 'Left
+            Case bnLeft 'Left
                 btnLeft_Click()
-            Case 7 'Center
+            Case bnCenter 'Center
                 btnCenter_Click()
-            Case 8 'Indent
+            Case bnIndent 'Indent
                 btnIndent_Click()
-            Case 9 'Reset
+            Case bnChangeFont 'Reset
                 'case handled in rolReset.click
-            Case 10 'Prev
+            Case bnPrevious 'Prev
                 btnPrevious_Click()
                 ClickMode = cmNone
-            Case 11 'Next
+            Case bnNext 'Next
                 btnNext_Click()
                 ClickMode = cmNone
         End Select
@@ -825,10 +825,9 @@ Partial Friend Class frmMain
     Public Sub SetPreviousNextEnables()
         Dim iLine As Integer
         iLine = GetPreviousParagraph(SelectStart)
-        ' 10 and 11 are the Prev and Next entries in rolButtons.
-        SetButtonEnabled(10, (iLine <> -1))
+        SetButtonEnabled(bnPrevious, (iLine <> -1))
         iLine = GetNextParagraph(SelectStart)
-        SetButtonEnabled(11, (iLine <> -1))
+        SetButtonEnabled(bnNext, (iLine <> -1))
     End Sub
 
     Function GetPreviousParagraph(ByRef posn As Integer)

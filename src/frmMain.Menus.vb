@@ -195,7 +195,7 @@ ExitSub:
     End Sub
 
     Public Sub DoPreviewExport()
-        ' Only one export window exists at a time. Button 4 stays disabled until ExportClosing
+        ' Only one export window exists at a time. Its button stays disabled until ExportClosing
         ' resets the flag and the reference.
         If bExportLoaded And Not (fExport Is Nothing) Then
             fExport.Focus()
@@ -206,14 +206,14 @@ ExitSub:
             MoveExportPanel()
             fExport.Show()
             bExportLoaded = True
-            SetButtonEnabled(4, False)
+            SetButtonEnabled(bnPreviewExport, False)
         End If
     End Sub
 
     Public Sub ExportClosing()
         bExportLoaded = False
         fExport = Nothing
-        SetButtonEnabled(4, True)
+        SetButtonEnabled(bnPreviewExport, True)
     End Sub
 
     Public Sub ExportToPNG(ByVal lsParagraphs As List(Of String))
@@ -469,10 +469,10 @@ ExitSub:
         sText = ""
         If EditFilename = "" Then
             If EditFileDirty Then
-                SetButtonOn(2, True)
+                SetButtonOn(bnSave, True)
                 lblFilename.Text = "Edit Text" & " *"
             Else
-                SetButtonOn(2, False)
+                SetButtonOn(bnSave, False)
                 lblFilename.Text = "Edit Text"
             End If
         Else
@@ -490,22 +490,22 @@ ExitSub:
                 lblFilename.Width - CInt(szHead.Width) _
                 , True)
             w.Dispose()
-            ' A trailing " *" and button 2 on mark unsaved changes.
+            ' A trailing " *" and the Save button on mark unsaved changes.
             If EditFileDirty Then
-                SetButtonOn(2, True)
+                SetButtonOn(bnSave, True)
                 lblFilename.Text = sText & sLine & " *"
             Else
-                SetButtonOn(2, False)
+                SetButtonOn(bnSave, False)
                 lblFilename.Text = "Edit File" & ": " & sLine
             End If
         End If
-        ' While the text is unfiltered, button 5 is shown on and disabled.
+        ' While the text is unfiltered, the Apply button is shown on and disabled.
         If EditFileUnfiltered Then
-            SetButtonOn(5, True)
-            SetButtonEnabled(5, False)
+            SetButtonOn(bnApply, True)
+            SetButtonEnabled(bnApply, False)
         Else
-            SetButtonOn(5, False)
-            SetButtonEnabled(5, True)
+            SetButtonOn(bnApply, False)
+            SetButtonEnabled(bnApply, True)
         End If
         lblFilename.Refresh()
     End Sub
