@@ -32,7 +32,7 @@ Friend Class ctlEdit
 
         Cursor = System.Windows.Forms.Cursors.IBeam
     End Sub
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub ctlEdit_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         DoResize()
     End Sub
 
@@ -80,7 +80,7 @@ Friend Class ctlEdit
             EditFont = New System.Drawing.Font(EditFontName, EditFontSize * EditFontScale, System.Drawing.FontStyle.Regular)
         End If
 
-        Dim halfout As Integer
+        Dim titleWidth As Integer
         ' A proportional font is refused and replaced by Lucida Console at size 10, and the
         ' metrics are still computed with the replacement.
         If Not IsFontMonoSpaced(EditFont) Then
@@ -105,15 +105,15 @@ Friend Class ctlEdit
         EditLineHeight = CInt(EditFont.GetHeight() + 1)
         Dim gx As System.Drawing.Graphics
         gx = CreateGraphics()
-        Dim oStr7, oStr8 As System.Drawing.SizeF
-        oStr7 = gx.MeasureString("1234567", EditFont)
-        oStr8 = gx.MeasureString("12345678", EditFont)
+        Dim size7Chars, size8Chars As System.Drawing.SizeF
+        size7Chars = gx.MeasureString("1234567", EditFont)
+        size8Chars = gx.MeasureString("12345678", EditFont)
         gx.Dispose()
         ' The width of one character is the difference between 8 and 7 characters, which cancels
         ' the fixed padding MeasureString adds. For example, 70 minus 62 gives 8 pixels.
-        EditCharWidth = oStr8.Width - oStr7.Width
-        halfout = TitleCharPerLine * EditCharWidth + 27
-        If Not Width = halfout Then
+        EditCharWidth = size8Chars.Width - size7Chars.Width
+        titleWidth = TitleCharPerLine * EditCharWidth + 27
+        If Not Width = titleWidth Then
         End If
         'determine number of displayable lines in window, assume only one font
         Dim visLines As Integer
@@ -138,19 +138,19 @@ SetFontExit:
     Public Function IsFontMonoSpaced(ByRef oFont As System.Drawing.Font) As Boolean
         Dim gx As System.Drawing.Graphics
         gx = CreateGraphics()
-        Dim onefontout, twofontout, boutout, ioutout As System.Drawing.SizeF
-        Dim halfout, Wdelta, idelta As Integer
-        onefontout = gx.MeasureString("1234567", oFont)
-        twofontout = gx.MeasureString("12345678", oFont)
-        boutout = gx.MeasureString("1234567W", oFont)
-        ioutout = gx.MeasureString("1234567i", oFont)
+        Dim size7Chars, size8Chars, sizeW, sizeI As System.Drawing.SizeF
+        Dim digitWidth, wWidth, iWidth As Integer
+        size7Chars = gx.MeasureString("1234567", oFont)
+        size8Chars = gx.MeasureString("12345678", oFont)
+        sizeW = gx.MeasureString("1234567W", oFont)
+        sizeI = gx.MeasureString("1234567i", oFont)
         gx.Dispose()
-        halfout = twofontout.Width - onefontout.Width
-        Wdelta = boutout.Width - onefontout.Width
-        idelta = ioutout.Width - onefontout.Width
-        ' Comparison binds tighter than And, so this reads as (halfout = Wdelta) And (halfout =
-        ' idelta).
-        IsFontMonoSpaced = halfout = Wdelta And halfout = idelta
+        digitWidth = size8Chars.Width - size7Chars.Width
+        wWidth = sizeW.Width - size7Chars.Width
+        iWidth = sizeI.Width - size7Chars.Width
+        ' Comparison binds tighter than And, so this reads as (digitWidth = wWidth) And
+        ' (digitWidth = iWidth).
+        IsFontMonoSpaced = digitWidth = wWidth And digitWidth = iWidth
     End Function
     ''' <summary>
     ''' Returns 0 for False or -1 for True. The font is valid only if FontValid is set, the line
@@ -195,23 +195,23 @@ SetFontExit:
         Dim iLen As Integer
         iLen = Len(sText)
         Dim i As Integer
-        Dim char_Renamed As String
+        Dim thisChar As String
         Dim lastChar As String
         Dim replaceChar As String
-        char_Renamed = ""
+        thisChar = ""
         lastChar = ""
         If iLen > 0 Then
             For i = 1 To iLen
-                lastChar = char_Renamed
-                char_Renamed = Mid(sText, i, 1)
-                If char_Renamed = pTab() Or char_Renamed = pNBSpace() Or char_Renamed = pBeginQuote() Or char_Renamed = pEndQuote() Or _
-                    (char_Renamed = pLF() And Not lastChar = pCR()) Then
-                    If char_Renamed = pBeginQuote() Or char_Renamed = pEndQuote() Then
+                lastChar = thisChar
+                thisChar = Mid(sText, i, 1)
+                If thisChar = pTab() Or thisChar = pNBSpace() Or thisChar = pBeginQuote() Or thisChar = pEndQuote() Or _
+                    (thisChar = pLF() And Not lastChar = pCR()) Then
+                    If thisChar = pBeginQuote() Or thisChar = pEndQuote() Then
                         replaceChar = pQuote()
                     Else
                         replaceChar = " "
                     End If
-                    If 0 And BugSwitch Then Bug("ReplaceIllegals: i " & i & " char " & Asc(char_Renamed) & " " & pQuote() & char_Renamed & pQuote() & " replaceChar " & Asc(replaceChar) & " " & pQuote() & replaceChar & pQuote())
+                    If 0 And BugSwitch Then Bug("ReplaceIllegals: i " & i & " char " & Asc(thisChar) & " " & pQuote() & thisChar & pQuote() & " replaceChar " & Asc(replaceChar) & " " & pQuote() & replaceChar & pQuote())
                     ' These branches rebuild the string around position i. For a one-character
                     ' string the first branch yields just replaceChar.
                     If i = 1 Then
@@ -224,7 +224,7 @@ SetFontExit:
                         sText2 = Microsoft.VisualBasic.Right(sText, iLen - i)
                         sText = sText1 & replaceChar & sText2
                     End If
-                    Bug("ReplaceIllegals: confirm: i " & i & " char " & Asc(char_Renamed) & " " & pQuote() & char_Renamed & pQuote() & " replaceChar " & Asc(replaceChar) & " " & pQuote() & replaceChar & pQuote())
+                    Bug("ReplaceIllegals: confirm: i " & i & " char " & Asc(thisChar) & " " & pQuote() & thisChar & pQuote() & " replaceChar " & Asc(replaceChar) & " " & pQuote() & replaceChar & pQuote())
                 End If
             Next i
         End If
@@ -730,27 +730,27 @@ SetFontExit:
         End Select
         MayProcessHotKeyDown = KeyCode = System.Windows.Forms.Keys.None
     End Function
-    Public Sub EditInsertChars(ByRef char_Renamed As String, Optional ByVal uName As String = unTyping)
+    Public Sub EditInsertChars(ByRef sChars As String, Optional ByVal uName As String = unTyping)
         ' Consecutive keystrokes share one undo step. A new snapshot is taken only when the last
         ' step was not Typing, was closed by caret movement, a click or an undo, or is in the redo
         ' state. A paste inserts under the Paste step that DoEditPaste has just taken.
         If bIsRedo Or Not UndoName = uName Or (UndoName = uName And UndoClosed) Then SetUndo(uName)
         Dim iLen As Integer, sNewText1 As String, sNewText2 As String
-        iLen = Len(char_Renamed)
+        iLen = Len(sChars)
         If SelectLength Then EditDeleteSelection()
         If SelectStart = 1 Then
-            EditText = char_Renamed & EditText
+            EditText = sChars & EditText
         ElseIf SelectStart > EditTextLength Then
-            EditText &= char_Renamed
+            EditText &= sChars
         Else 'find left text at cursor
             sNewText1 = Microsoft.VisualBasic.Left(EditText, SelectStart - 1)
             sNewText2 = Microsoft.VisualBasic.Right(EditText, EditTextLength - SelectStart + 1)
-            EditText = sNewText1 & char_Renamed & sNewText2
+            EditText = sNewText1 & sChars & sNewText2
         End If
         EditTextLength = EditTextLength + iLen
         ' Only an insert of exactly one CRLF pair adds a line entry. Any other insert, including
         ' pasted text with line breaks, only lengthens the current line and shifts later starts.
-        If char_Renamed = pCRLF() Then AddEditLine(SelectStart) Else BiasEditLines(SelectStart, iLen)
+        If sChars = pCRLF() Then AddEditLine(SelectStart) Else BiasEditLines(SelectStart, iLen)
         ' The caret lands after the inserted text. For example, inserting "ab" at 5 puts it at 7.
         SetInsertionPoint(SelectStart + iLen)
         StickyColumn = -1
@@ -1121,12 +1121,12 @@ SetFontExit:
             If ClickShift = fNone Then
 
                 Dim column, visLine As Integer
-                Dim char_Renamed, line As Integer
+                Dim charPosn, line As Integer
                 Dim slopX, slopY As Integer
-                ConvertEditTextPoint(ClickX, ClickY, column, visLine, char_Renamed, line, slopX, slopY)
-                Dim wPart1Start, wPart2Start As String
-                wPart1Start = char_Renamed
-                wPart2Start = char_Renamed
+                ConvertEditTextPoint(ClickX, ClickY, column, visLine, charPosn, line, slopX, slopY)
+                Dim wordStart, wordEnd As Integer
+                wordStart = charPosn
+                wordEnd = charPosn
                 If slopX > 0 Then
                     SpaceyColumn = column
                 Else
@@ -1135,24 +1135,24 @@ SetFontExit:
                 Dim sTest As String
                 Dim nTermIndex As Integer
                 '  find word from insertion point to right
-                sTest = Mid$(EditText, char_Renamed, 1)
+                sTest = Mid$(EditText, charPosn, 1)
                 If IsWord(sTest) Then
-                    wPart2Start = char_Renamed + 1
-                    If CType(wPart2Start, Double) <> EditTextLength + 1 Then
-                        For nTermIndex = char_Renamed To EditTextLength
+                    wordEnd = charPosn + 1
+                    If wordEnd <> EditTextLength + 1 Then
+                        For nTermIndex = charPosn To EditTextLength
                             sTest = Mid$(EditText, nTermIndex, 1)
-                            If IsWord(sTest) Then wPart2Start = nTermIndex + 1 Else Exit For
+                            If IsWord(sTest) Then wordEnd = nTermIndex + 1 Else Exit For
                         Next nTermIndex
                     End If
                 End If
-                If char_Renamed > 1 Then
-                    sTest = Mid$(EditText, char_Renamed - 1, 1)
+                If charPosn > 1 Then
+                    sTest = Mid$(EditText, charPosn - 1, 1)
                     If IsWord(sTest) Then
-                        wPart1Start = char_Renamed - 1
-                        If CType(wPart1Start, Double) <> 1 Then
-                            For nTermIndex = char_Renamed - 1 To 1 Step -1
+                        wordStart = charPosn - 1
+                        If wordStart <> 1 Then
+                            For nTermIndex = charPosn - 1 To 1 Step -1
                                 sTest = Mid$(EditText, nTermIndex, 1)
-                                If IsWord(sTest) Then wPart1Start = nTermIndex Else Exit For
+                                If IsWord(sTest) Then wordStart = nTermIndex Else Exit For
                             Next nTermIndex
                         End If
                     End If
@@ -1162,33 +1162,33 @@ SetFontExit:
                 '  replace with left and right end of white space region
                 ' or grab the word to left or right
                 ' Don't do ws/word combo
-                Dim iWord As Boolean
-                If char_Renamed > 1 Then
-                    sTest = Mid$(EditText, char_Renamed - 1, 1)
-                    iWord = IsWS(sTest)
-                    sTest = Mid$(EditText, char_Renamed, 1)
-                    If iWord And IsWS(sTest) Then
-                        wPart1Start = char_Renamed - 1
-                        If CType(wPart1Start, Double) <> 1 Then
-                            For nTermIndex = char_Renamed - 1 To 1 Step -1
+                Dim bLeftWS As Boolean
+                If charPosn > 1 Then
+                    sTest = Mid$(EditText, charPosn - 1, 1)
+                    bLeftWS = IsWS(sTest)
+                    sTest = Mid$(EditText, charPosn, 1)
+                    If bLeftWS And IsWS(sTest) Then
+                        wordStart = charPosn - 1
+                        If wordStart <> 1 Then
+                            For nTermIndex = charPosn - 1 To 1 Step -1
                                 sTest = Mid$(EditText, nTermIndex, 1)
-                                If IsWS(sTest) Then wPart1Start = nTermIndex Else Exit For
+                                If IsWS(sTest) Then wordStart = nTermIndex Else Exit For
                             Next nTermIndex
                         End If
-                        wPart2Start = char_Renamed + 1
-                        If CType(wPart2Start, Double) <> EditTextLength + 1 Then
-                            For nTermIndex = char_Renamed To EditTextLength
+                        wordEnd = charPosn + 1
+                        If wordEnd <> EditTextLength + 1 Then
+                            For nTermIndex = charPosn To EditTextLength
                                 sTest = Mid$(EditText, nTermIndex, 1)
-                                If IsWS(sTest) Then wPart2Start = nTermIndex + 1 Else Exit For
+                                If IsWS(sTest) Then wordEnd = nTermIndex + 1 Else Exit For
                             Next nTermIndex
                         End If
                     End If
                 End If
 
-                If wPart1Start = wPart2Start Then
-                    SetInsertionPoint(wPart1Start)
+                If wordStart = wordEnd Then
+                    SetInsertionPoint(wordStart)
                 Else
-                    SetSelection(wPart1Start, CInt(CDbl(wPart2Start) - CDbl(wPart1Start)))
+                    SetSelection(wordStart, wordEnd - wordStart)
                 End If
             End If
             StickyColumn = -1
@@ -1434,7 +1434,7 @@ SetFontExit:
     ''' or left, positive below or past the line end.
     ''' </summary>
     Private Sub ConvertEditTextPoint(ByVal X As Integer, ByVal Y As Integer, ByRef column As Integer, ByRef row As Integer,
-      ByRef char_Renamed As Integer, ByRef line As Integer, ByRef slopX As Integer, ByRef slopY As Integer)
+      ByRef charPosn As Integer, ByRef line As Integer, ByRef slopX As Integer, ByRef slopY As Integer)
         ' First, get pixels into char units.
         Dim pixelX, pixelY As Integer
         pixelX = X - MarginLTRB
@@ -1465,16 +1465,16 @@ SetFontExit:
             Else
                 StickyColumn = -1
             End If
-            char_Renamed = EditLineData(ldStart, line) + column
+            charPosn = EditLineData(ldStart, line) + column
         Else
             line = EditLineCount - 1
             row = line - EditTopLine
             column = EditLineData(ldLength, line)
-            char_Renamed = EditTextLength + 1
+            charPosn = EditTextLength + 1
             StickyColumn = -1
             SpaceyColumn = -1
         End If
-        Bug("ConvertEditTextPoint: X " & X & " Y " & Y & " column " & column & " row " & row & " char " & char_Renamed & " line " & line & " slopY " & slopY)
+        Bug("ConvertEditTextPoint: X " & X & " Y " & Y & " column " & column & " row " & row & " char " & charPosn & " line " & line & " slopY " & slopY)
     End Sub
     Public Sub GetColumnLine(ByRef charPosn As Integer, ByRef column As Integer, ByRef line As Integer)
         Dim oLine As Integer
@@ -1542,10 +1542,10 @@ SetFontExit:
         End If
 
         If TitleTS Then
-            gx.DrawLine(New Pen(System.Drawing.Color.Black), 64, 48, 576, 48)
-            gx.DrawLine(New Pen(System.Drawing.Color.Black), 576, 48, 576, 432)
-            gx.DrawLine(New Pen(System.Drawing.Color.Black), 576, 432, 64, 432)
-            gx.DrawLine(New Pen(System.Drawing.Color.Black), 64, 432, 64, 48)
+            gx.DrawLine(New Pen(System.Drawing.Color.Black), TitleTSLeft, TitleTSTop, TitleTSRight, TitleTSTop)
+            gx.DrawLine(New Pen(System.Drawing.Color.Black), TitleTSRight, TitleTSTop, TitleTSRight, TitleTSBottom)
+            gx.DrawLine(New Pen(System.Drawing.Color.Black), TitleTSRight, TitleTSBottom, TitleTSLeft, TitleTSBottom)
+            gx.DrawLine(New Pen(System.Drawing.Color.Black), TitleTSLeft, TitleTSBottom, TitleTSLeft, TitleTSTop)
         End If
 
     End Sub
