@@ -176,12 +176,12 @@ SetFontExit:
     ''' table. By default the caret goes to position 1 with no selection.
     ''' </summary>
     Public Sub SetEditText(ByVal sText As String, Optional ByRef selStart As Integer = 1, Optional ByRef selLength As Integer = 0)
-        Bugp(12290, "> SetEditText: SelectStart " & SelectStart & " SelectLength " & SelectLength & " to selStart " & selStart & " selLength " & selLength)
+        Bugp(BUG_EVENT, "> SetEditText: SelectStart " & SelectStart & " SelectLength " & SelectLength & " to selStart " & selStart & " selLength " & selLength)
         EditText = ReplaceIllegals(sText)
         EditTextLength = Len(EditText)
         frmMain.ParseEditText(EditText)
         If selLength > 0 Then SetSelection(selStart, selLength) _
-        Else Bugp(12292, "SetEditText -> SetInsertionPoint") : SetInsertionPoint(selStart) : Bugp(12292, "< SetEditText <- SetInsertionPoint")
+        Else Bugp(BUG_EDIT, "SetEditText -> SetInsertionPoint") : SetInsertionPoint(selStart) : Bugp(BUG_EDIT, "< SetEditText <- SetInsertionPoint")
         ParseValid = False
     End Sub
     ''' <summary>
@@ -357,14 +357,14 @@ SetFontExit:
     Private Sub ctlEdit_FontChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FontChanged
     End Sub
     Private Sub ctlEdit_LostFocus(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.LostFocus
-        Bugp(20482, "UserControl_LostFocus -> ctlEdit_LostFocus")
+        Bugp(BUG_VVEVENT, "UserControl_LostFocus -> ctlEdit_LostFocus")
         ctlEdit_LostFocus()
     End Sub
     Private Sub ctlEdit_LostFocus()
-        Bugp(20482, "ctlEdit_LostFocus")
+        Bugp(BUG_VVEVENT, "ctlEdit_LostFocus")
     End Sub
     Private Sub ctlEdit_GotFocus()
-        Bugp(20482, "ctlEdit_GotFocus")
+        Bugp(BUG_VVEVENT, "ctlEdit_GotFocus")
     End Sub
     Public Sub ResetSelection()
         SelectStart = 1
@@ -559,7 +559,7 @@ SetFontExit:
     End Sub
 
     Public Sub DoEditPaste()
-        Bugp(12292, "DoEditPaste")
+        Bugp(BUG_EDIT, "DoEditPaste")
         Dim clipText As String
         clipText = ReplaceIllegals(My.Computer.Clipboard.GetText())
         Dim lenText As Integer
@@ -575,14 +575,14 @@ SetFontExit:
     End Sub
 
     Public Sub DoEditCopy()
-        Bugp(12292, "DoEditCopy")
+        Bugp(BUG_EDIT, "DoEditCopy")
         If SelectStart > 0 And SelectLength > 0 Then
             My.Computer.Clipboard.Clear()
             My.Computer.Clipboard.SetText(Mid$(EditText, SelectStart, SelectLength))
         End If
     End Sub
     Public Sub DoEditCut()
-        Bugp(12292, "DoEditCut")
+        Bugp(BUG_EDIT, "DoEditCut")
         If SelectStart > 0 And SelectLength > 0 Then
             SetUndo(unCut)
             My.Computer.Clipboard.Clear()
@@ -651,14 +651,14 @@ SetFontExit:
         Return bHandled
     End Function
     Private Sub ctlEdit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        Bugp(16384, "ctlEdit.ctlEdit_KeyDown: KeyCode " & CShort(e.KeyCode) & " Shift " & CShort(e.Shift))
+        Bugp(BUG_VVERBOSE, "ctlEdit.ctlEdit_KeyDown: KeyCode " & CShort(e.KeyCode) & " Shift " & CShort(e.Shift))
         ' CShort(True) is -1, so the "And 1" tests see 1 while Shift is down. ClickShift is shared
         ' with the mouse handlers.
         ClickShift = CShort(e.Shift)
     End Sub
     Private Sub ctlEdit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim KeyAscii As Integer = AscW(e.KeyChar)
-        Bugp(16384, "ctlEdit_KeyPress: KeyAscii " & KeyAscii & " = " & pQuote() & ChrW(KeyAscii) & pQuote())
+        Bugp(BUG_VVERBOSE, "ctlEdit_KeyPress: KeyAscii " & KeyAscii & " = " & pQuote() & ChrW(KeyAscii) & pQuote())
         ' Printable characters are inserted, Tab inserts a space and Enter inserts a CRLF pair.
         ' Other control characters are ignored.
         If KeyAscii >= 32 Then EditInsertChars(ChrW(KeyAscii)) Else If KeyAscii = 9 Then EditInsertChars(" ") Else If KeyAscii = 13 Then EditInsertChars(pCRLF())
@@ -671,11 +671,11 @@ SetFontExit:
     Public Function MayProcessHotKeyDown(ByRef KeyCode As System.Windows.Forms.Keys, ByRef Shift As Short, ByRef KeyAscii As Short) As Boolean
         Select Case KeyCode
             Case System.Windows.Forms.Keys.Delete
-                Bugp(12290, "ctlEdit_KeyDown: kcDelete")
+                Bugp(BUG_EVENT, "ctlEdit_KeyDown: kcDelete")
                 EditDeleteChar()
                 KeyCode = 0 'prevent text box from autoscroll?
             Case System.Windows.Forms.Keys.Back
-                Bugp(12290, "ctlEdit_KeyDown: kcBackspace")
+                Bugp(BUG_EVENT, "ctlEdit_KeyDown: kcBackspace")
                 EditBackspaceChar()
                 KeyCode = 0 'prevent text box from autoscroll?
             Case System.Windows.Forms.Keys.Left
@@ -695,7 +695,7 @@ SetFontExit:
                 EditArrowDown()
                 KeyCode = 0
             Case System.Windows.Forms.Keys.F5
-                Bugp(12290, "ctlEdit_KeyDown: kcF5")
+                Bugp(BUG_EVENT, "ctlEdit_KeyDown: kcF5")
                 ParseValid = False
                 KeyCode = 0
             Case (System.Windows.Forms.Keys.X Or System.Windows.Forms.Keys.Control) ' Ctrl+X
@@ -726,7 +726,7 @@ SetFontExit:
                 DoEditSelectAll()
                 KeyCode = System.Windows.Forms.Keys.None
             Case Else
-                Bugp(12290, "ctlEdit_KeyDown: KeyCode " & CInt(KeyCode) & " Shift " & Shift)
+                Bugp(BUG_EVENT, "ctlEdit_KeyDown: KeyCode " & CInt(KeyCode) & " Shift " & Shift)
         End Select
         MayProcessHotKeyDown = KeyCode = System.Windows.Forms.Keys.None
     End Function
@@ -864,7 +864,7 @@ SetFontExit:
         Dim column, line As Integer
         GetColumnLine(SelectStart, column, line)
         If line > 0 Then
-            Bugp(12292, "> EditArrowUp: column " & column & " line " & line & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
+            Bugp(BUG_EDIT, "> EditArrowUp: column " & column & " line " & line & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
             If column >= EditLineData(ldLength, line - 1) Then
                 If StickyColumn = -1 Then StickyColumn = column
                 column = EditLineData(ldLength, line - 1)
@@ -894,7 +894,7 @@ SetFontExit:
             ' On the first line nothing moves; the caret line is only scrolled into view.
             MayAutoScroll(line)
         End If
-        Bugp(12292, "< EditArrowUp: SelectColumnStart " & SelectColumnStart & " SelectLineStart " & SelectLineStart & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
+        Bugp(BUG_EDIT, "< EditArrowUp: SelectColumnStart " & SelectColumnStart & " SelectLineStart " & SelectLineStart & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
     End Sub
     Public Sub MaySetSpaceyColumn(ByRef line As Integer, ByRef column As Integer)
         If EditLineData(ldStart, line) + EditLineData(ldLength, line) = EditLineData(ldStart, line + 1) Then
@@ -933,7 +933,7 @@ SetFontExit:
         ' The caret moves down when it is above the last line. On the last line, with Shift up, a
         ' selection is only collapsed to its end.
         If line < EditLineCount - 1 Then
-            Bugp(12292, "> EditArrowDown: line " & line & " column " & column & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
+            Bugp(BUG_EDIT, "> EditArrowDown: line " & line & " column " & column & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
             If column >= EditLineData(ldLength, line + 1) Then
                 If StickyColumn = -1 Then StickyColumn = column
                 column = EditLineData(ldLength, line + 1)
@@ -961,7 +961,7 @@ SetFontExit:
         Else
             MayAutoScroll(line)
         End If
-        Bugp(12292, "< EditArrowDown: SelectColumnStart " & SelectColumnStart & " SelectLineStart " & SelectLineStart & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
+        Bugp(BUG_EDIT, "< EditArrowDown: SelectColumnStart " & SelectColumnStart & " SelectLineStart " & SelectLineStart & " StickyColumn " & StickyColumn & " SpaceyColumn " & SpaceyColumn)
     End Sub
     ''' <summary>
     ''' Removes the selected span and leaves the caret at SelectStart. A full-text selection goes
@@ -1256,7 +1256,7 @@ SetFontExit:
                 scrEditV.Value = iNewTopLine
                 ScrollTo(scrEditV.Value)
                 Sleep(50)
-                Bugp(12290, "- MayScrollTo: iNewTopLine" & iNewTopLine)
+                Bugp(BUG_EVENT, "- MayScrollTo: iNewTopLine" & iNewTopLine)
             End If
         End If
     End Sub

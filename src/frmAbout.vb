@@ -4,12 +4,12 @@ Friend Class frmAbout
     Inherits System.Windows.Forms.Form
 	
     Private Sub frmAbout_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        Bugp(16384, "> About")
+        Bugp(BUG_VVERBOSE, "> About")
 
 		' Replaces the designer's placeholder "Version" text on each load.
 		lblVersion.Text = "Version " & GetCurrentVersion
 		
-        Bugp(16384, "< About")
+        Bugp(BUG_VVERBOSE, "< About")
 
     End Sub
 	

@@ -116,7 +116,7 @@ Friend Class frmExport
         sOldExportAlignment = ExportAlignment
         iOldExportDropshadow = ExportDropshadow
 
-        Bugp(16384, "GetTabTextOldValues (DoCancel): TextBackdropColor " & ColorToString(ExportTextBackdropColor) & _
+        Bugp(BUG_VVERBOSE, "GetTabTextOldValues (DoCancel): TextBackdropColor " & ColorToString(ExportTextBackdropColor) & _
             " TextBackdropOpacity " & ExportTextBackdropOpacity & " SlateFont " & ExportFont & _
         " SlateFontStyle " & ExportFontStyle & _
         " SlateFontSize " & ExportFontSize & " SlateAlignment " & ExportAlignment & " SlateTextColor " & ColorToString(ExportTextColor) & _

@@ -466,9 +466,9 @@ Partial Friend Class frmMain
 
         If ParseMode = pmRefresh Then
             If Not ParseValid Then
-                Bugp(12292, "tmrPreviewTimer -> RedrawEditText")
+                Bugp(BUG_PAINT, "tmrPreviewTimer -> RedrawEditText")
                 RedrawEditText()
-                Bugp(12292, "tmrPreviewTimer <- RedrawEditText")
+                Bugp(BUG_PAINT, "tmrPreviewTimer <- RedrawEditText")
             End If
             ctlEdit1.MaintainCaret()
         End If

@@ -153,7 +153,7 @@ Partial Friend Class frmMain
 
     Public Sub DoFileSave()
         Dim result As Integer
-        Bugp(16384, "> mnuFileSave_Click")
+        Bugp(BUG_VVERBOSE, "> mnuFileSave_Click")
         ' A negative RWChecker result skips saving entirely and shows DemoVersionWarning instead.
         If (RWChecker() < 0) Then
             DemoVersionWarning()
@@ -173,12 +173,12 @@ Partial Friend Class frmMain
         End If
         ctlEdit1.Focus()
 ExitSub:
-        Bugp(16384, "< mnuFileSave_Click")
+        Bugp(BUG_VVERBOSE, "< mnuFileSave_Click")
     End Sub
 
     Public Sub DoFileSaveAs()
         Dim result As Integer
-        Bugp(16384, "> mnuFileSaveAs_Click")
+        Bugp(BUG_VVERBOSE, "> mnuFileSaveAs_Click")
         If (RWChecker() < 0) Then
             DemoVersionWarning()
             GoTo ExitSub
@@ -191,7 +191,7 @@ ExitSub:
         End If
         ctlEdit1.Focus()
 ExitSub:
-        Bugp(16384, "< mnuFileSaveAs_Click")
+        Bugp(BUG_VVERBOSE, "< mnuFileSaveAs_Click")
     End Sub
 
     Public Sub DoPreviewExport()
@@ -386,7 +386,7 @@ ExitSub:
             Do
                 sLine = LineInput(2)
                 sText = sText + sLine + vbCrLf
-                Bugp(12292, "INPUT" & pQuote() & sLine & pQuote() & " Len " _
+                Bugp(BUG_OPEN, "INPUT" & pQuote() & sLine & pQuote() & " Len " _
                     & Len(sLine) _
                     & " All " & Len(sText))
             Loop
@@ -415,7 +415,7 @@ ExitSub:
     Private Function MayCloseSaveFile() As Object
         ' Returns: Yes/No/Cancel
         Dim result As Integer
-        Bugp(16384, "> MayCloseSaveFile")
+        Bugp(BUG_VVERBOSE, "> MayCloseSaveFile")
         ' Returns Yes, No or Cancel. When RWChecker is negative it returns No without prompting,
         ' so callers go ahead without saving.
         MayCloseSaveFile = MsgBoxResult.No
@@ -437,11 +437,11 @@ ExitSub:
             End If
         End If
 ExitSub:
-        Bugp(16384, "< MayCloseSaveFile")
+        Bugp(BUG_VVERBOSE, "< MayCloseSaveFile")
     End Function
 
     Private Function MayCloseSaveFileDialog() As Integer
-        Bugp(16384, "> MayCloseSaveFileDialog")
+        Bugp(BUG_VVERBOSE, "> MayCloseSaveFileDialog")
         If (RWChecker() < 0) Then GoTo ExitSub
         MayCloseSaveFileDialog = MsgBoxResult.No
         If EditFileDirty Then
@@ -458,7 +458,7 @@ ExitSub:
                 "Save Changes?")
         End If
 ExitSub:
-        Bugp(16384, "< MayCloseSaveFile")
+        Bugp(BUG_VVERBOSE, "< MayCloseSaveFile")
     End Function
 
     Public Sub UpdateFilename()
@@ -516,7 +516,7 @@ ExitSub:
         Dim sFn As String
         Dim sEx As String
         Dim sFile As String
-        Bugp(16384, "> FileSaveAsDialog")
+        Bugp(BUG_VVERBOSE, "> FileSaveAsDialog")
         sFn = IO.Path.GetFileNameWithoutExtension(EditFilename)
         sEx = GetFileFormat(EditFilename)
         ' A named file in another format is offered under the same folder and name with .rwap.
@@ -548,7 +548,7 @@ ExitSub:
         FileSaveAsDialog = result
         ctlEdit1.Focus()
         ClickMode = cmButton
-        Bugp(16384, "< FileSaveAsDialog")
+        Bugp(BUG_VVERBOSE, "< FileSaveAsDialog")
     End Function
 
     Private Function MayFilterSaveFile() As Integer
@@ -573,7 +573,7 @@ ExitSub:
     End Function
 
     Private Function DoSave(ByRef sFile As String) As Boolean
-        Bugp(16384, "> DoFileSave")
+        Bugp(BUG_VVERBOSE, "> DoFileSave")
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         ctlEdit1.SetMousePointer(System.Windows.Forms.Cursors.WaitCursor)
         ' Any open or write error jumps to the close, is reported, and the save returns False.
@@ -589,7 +589,7 @@ ExitSub_FileSave:
         Me.Cursor = System.Windows.Forms.Cursors.Default
 
         ctlEdit1.SetMousePointer(System.Windows.Forms.Cursors.IBeam)
-        Bugp(16384, "< DoFileSave")
+        Bugp(BUG_VVERBOSE, "< DoFileSave")
     End Function
 
     Private Sub mnuFileSend_Click()

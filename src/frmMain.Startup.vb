@@ -43,7 +43,7 @@ Partial Friend Class frmMain
     Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
         DefaultBugGlobals()
         GetBugSettings(My.Application.Info.Title)
-        Bugp(16384, "> frmMain_Load")
+        Bugp(BUG_VVERBOSE, "> frmMain_Load")
 
         DefaultGlobals()
         DefaultMainPanelPosition()
@@ -76,7 +76,7 @@ Partial Friend Class frmMain
 
         BypassChanged = 0
         tmrPreview.Enabled = True
-        Bugp(16384, "< frmMain_Load")
+        Bugp(BUG_VVERBOSE, "< frmMain_Load")
     End Sub
 
     Private Sub frmMain_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Shown
@@ -161,14 +161,14 @@ Partial Friend Class frmMain
 
     Private Sub frmMain_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.LostFocus
         ' we have to turn off our selection highlights while we do something else, or they'll persist.
-        Bugp(12292, "Form_LostFocus -> ctlEdit1.InvertOff")
+        Bugp(BUG_INVERT, "Form_LostFocus -> ctlEdit1.InvertOff")
         ' Pairs with InvertOn in GotFocus; the two must stay matched or the highlight state
         ' drifts.
         ctlEdit1.InvertOff()
     End Sub
 
     Private Sub frmMain_GotFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.GotFocus
-        Bugp(12292, "Form_GotFocus -> ctlEdit1.InvertOn")
+        Bugp(BUG_INVERT, "Form_GotFocus -> ctlEdit1.InvertOn")
         ctlEdit1.InvertOn()
     End Sub
 

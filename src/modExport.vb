@@ -295,7 +295,7 @@ Module modExport
         End If
 
         If ConstructExportPage Then
-            Bugp(16384, "< ConstructExportPage OK")
+            Bugp(BUG_VVERBOSE, "< ConstructExportPage OK")
         Else
             Bug("< ConstructExportPage FAILED")
         End If
@@ -390,7 +390,7 @@ Module modExport
         fMarginY = ExportYSpacing
 
         If (bDebug) Then
-            Bugp(16384, "- RenderSlate " & sPreview & ": ExportFontSize " & ExportFontSize & " ExportFontSize " & ExportFontSize & " Font Height " & oFont.GetHeight() & " Font Size " & oFont.Size & " Font SizeInPoints " & oFont.SizeInPoints)
+            Bugp(BUG_VVERBOSE, "- RenderSlate " & sPreview & ": ExportFontSize " & ExportFontSize & " ExportFontSize " & ExportFontSize & " Font Height " & oFont.GetHeight() & " Font Size " & oFont.Size & " Font SizeInPoints " & oFont.SizeInPoints)
         End If
         iStr = lsLines.Count
 
@@ -407,7 +407,7 @@ Module modExport
             iTextTop = (rBitmap.Height - (lsLines.Count - 1) * oFont.GetHeight() * fMarginY - oFont1.GetHeight() * fMarginY) / 2
         End If
 
-        Bugp(16384, "> RenderSlate: lsLines.Count " & lsLines.Count)
+        Bugp(BUG_VVERBOSE, "> RenderSlate: lsLines.Count " & lsLines.Count)
 
         pGraphics = Graphics.FromImage(rBitmap)
 
@@ -559,7 +559,7 @@ Module modExport
         ' publish results
 
         If (bOK) Then
-            Bugp(16384, "< RenderSlate OK")
+            Bugp(BUG_VVERBOSE, "< RenderSlate OK")
         Else
             Bug("< RenderSlate FAILED")
         End If
