@@ -151,10 +151,10 @@ Friend Class frmExport
     Private Sub btnBgndPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBgndPath.Click
 
         Dim DlgResp As System.Windows.Forms.DialogResult
-        Dim Cancel1 As Boolean
+        Dim bCancelled As Boolean
         Dim bValid As Boolean
 
-        Cancel1 = False
+        bCancelled = False
         bValid = False
 
         ' The dialog reopens until IsImageFileValid accepts the file or the user cancels.
@@ -182,7 +182,7 @@ Friend Class frmExport
 
             DlgResp = OpenFileDialog1.ShowDialog()
             If DlgResp = Windows.Forms.DialogResult.Cancel Then
-                Cancel1 = True
+                bCancelled = True
                 Exit Do
             End If
 
@@ -194,7 +194,7 @@ Friend Class frmExport
 
         Loop
 
-        If Cancel1 = True Then Exit Sub
+        If bCancelled = True Then Exit Sub
 
         ' After the loop, FileName is the file that passed validation.
         ExportBkgPath(ExportResolution) = OpenFileDialog1.FileName
@@ -239,9 +239,7 @@ Friend Class frmExport
         FontDialog1.ShowColor = True
         ' The dialog always opens at 16 points whatever the current size. The size picked in the
         ' dialog replaces txtSlateFontSize.
-        Dim sz As Single = 16.0
-        Dim fs As FontStyle = StringToFontStyle(txtSlateFontStyle.Text)
-        temp_font = New Font(txtSlateFont.Text, sz, fs)
+        temp_font = New Font(txtSlateFont.Text, 16.0!, StringToFontStyle(txtSlateFontStyle.Text))
         FontDialog1.Font = temp_font
 
         FontDialog1.Color = oSlateTextColor
@@ -620,7 +618,6 @@ Friend Class frmExport
         Dim bAdv As Boolean = (ExportXOrigin <> EXPORT_XORIGIN_DEFAULT) Or (ExportYOrigin <> EXPORT_YORIGIN_DEFAULT) Or (ExportFontSize1 <> ExportFontSize) Or (ExportYSpacing <> EXPORT_YSPACING_DEFAULT)
         chkSlateAdvanced.Checked = bAdv
         Me.pnlSlateAdvanced.Visible = bAdv
-        Dim iHeightEven As Integer = MultiGetEvenHeight(-1)
         ' A fraction is shown as a percentage. For example, 0.0625 gives "6.25".
         txtSlateXOrigin.Text = Format$(ExportXOrigin * 100.0, "0.##")
         txtSlateYOrigin.Text = Format$(ExportYOrigin * 100.0, "0.##")

@@ -22,7 +22,7 @@ Partial Friend Class frmMain
 		Me.dlgCommonDialogSave = New System.Windows.Forms.SaveFileDialog()
 		Me.dlgCommonDialogFont = New System.Windows.Forms.FontDialog()
 		Me.dlgCommonDialogPrint = New System.Windows.Forms.PrintDialog()
-		Me.v = New System.Windows.Forms.Label()
+		Me.lblTextSize = New System.Windows.Forms.Label()
 		Me.Label5 = New System.Windows.Forms.Label()
 		Me.Label4 = New System.Windows.Forms.Label()
 		Me.Label2 = New System.Windows.Forms.Label()
@@ -284,19 +284,19 @@ Partial Friend Class frmMain
 		'
 		Me.dlgCommonDialogFont.Color = System.Drawing.SystemColors.ControlText
 		'
-		'v
+		'lblTextSize
 		'
-		Me.v.BackColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(72, Byte), Integer))
-		Me.v.Cursor = System.Windows.Forms.Cursors.Default
-		Me.v.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold)
-		Me.v.ForeColor = System.Drawing.Color.White
-		Me.v.Location = New System.Drawing.Point(9, 376)
-		Me.v.Name = "v"
-		Me.v.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.v.Size = New System.Drawing.Size(84, 21)
-		Me.v.TabIndex = 37
-		Me.v.Tag = "Application Title"
-		Me.v.Text = "Text Size"
+		Me.lblTextSize.BackColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(72, Byte), Integer))
+		Me.lblTextSize.Cursor = System.Windows.Forms.Cursors.Default
+		Me.lblTextSize.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold)
+		Me.lblTextSize.ForeColor = System.Drawing.Color.White
+		Me.lblTextSize.Location = New System.Drawing.Point(9, 376)
+		Me.lblTextSize.Name = "lblTextSize"
+		Me.lblTextSize.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.lblTextSize.Size = New System.Drawing.Size(84, 21)
+		Me.lblTextSize.TabIndex = 37
+		Me.lblTextSize.Tag = "Application Title"
+		Me.lblTextSize.Text = "Text Size"
 		'
 		'Label5
 		'
@@ -786,7 +786,7 @@ Partial Friend Class frmMain
 		Me.pnlCtrlRight.Controls.Add(Me.chkFilterAuto)
 		Me.pnlCtrlRight.Controls.Add(Me.txtTitleMaxLines)
 		Me.pnlCtrlRight.Controls.Add(Me.txtTitleCharPerLine)
-		Me.pnlCtrlRight.Controls.Add(Me.v)
+		Me.pnlCtrlRight.Controls.Add(Me.lblTextSize)
 		Me.pnlCtrlRight.Controls.Add(Me.Label5)
 		Me.pnlCtrlRight.Controls.Add(Me.Label4)
 		Me.pnlCtrlRight.Controls.Add(Me.Label2)

@@ -328,25 +328,25 @@ Partial Friend Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Inserts Text_Renamed before posn and restarts the scan there, so NextChar is the first
+    ''' Inserts sText before posn and restarts the scan there, so NextChar is the first
     ''' inserted character and is parsed next.
     ''' </summary>
-    Private Sub InsertEditText(ByRef posn As Integer, ByRef Text_Renamed As String)
+    Private Sub InsertEditText(ByRef posn As Integer, ByRef sText As String)
         Dim Pre_String As String
         Dim Post_String As String
 
-        If Len(Text_Renamed) <= 0 Then
+        If Len(sText) <= 0 Then
             Exit Sub
         End If
 
         If posn = 1 Then
-            EditText = Text_Renamed & EditText
+            EditText = sText & EditText
         ElseIf CharCount > EditTextLength Then
-            EditText = EditText & Text_Renamed
+            EditText = EditText & sText
         Else
             Pre_String = VB.Left(EditText, posn - 1)
             Post_String = VB.Right(EditText, EditTextLength - posn + 1)
-            EditText = Pre_String & Text_Renamed & Post_String
+            EditText = Pre_String & sText & Post_String
         End If
 
         'Reset TextOffset, CharCount, and NextChar
@@ -686,7 +686,7 @@ Partial Friend Class frmMain
     ''' rolReset is not in this list; its click goes to rolReset_Click.
     ''' </summary>
     Private Sub rolButtons_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rolNew.Click, rolOpen.Click, rolSave.Click, rolSaveAs.Click, rolExport.Click, rolApply.Click, rolLeft.Click, rolCenter.Click, rolRight.Click, rolPrev.Click, rolNext.Click
-        Dim Index As Short = CShort(CType(eventSender, RolloverControl).Index)
+        Dim Index As Short = CType(eventSender, RolloverControl).Index
 
         ResetFilterIdle()
         rolButtonsDoClick(Index)

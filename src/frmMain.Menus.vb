@@ -448,13 +448,11 @@ ExitSub:
             Dim sMsg As String
             If EditFilename <> "" Then sMsg = "Do you want to save the changes you made to: " & pCRLF() & EditFilename & "?" Else sMsg = "Do you want to save the changes you made?"
             Me.Focus()
-            ' OkCancel (1) plus AbortRetryIgnore (2) gives style 3, the YesNoCancel button set, so
-            ' the reply is Yes, No or Cancel. Without unsaved changes the result is No and no box
+            ' The reply is Yes, No or Cancel. Without unsaved changes the result is No and no box
             ' is shown.
             MayCloseSaveFileDialog = MsgBox(sMsg, _
-                MsgBoxStyle.OkCancel + _
-                MsgBoxStyle.SystemModal + _
-                MsgBoxStyle.AbortRetryIgnore, _
+                MsgBoxStyle.YesNoCancel + _
+                MsgBoxStyle.SystemModal, _
                 "Save Changes?")
         End If
 ExitSub:
@@ -668,9 +666,6 @@ ExitSub_FileSave:
     End Sub
 
     Public Sub ShowHelp()
-        Dim s, sDrive As String
-        s = My.Application.Info.DirectoryPath
-        sDrive = System.IO.Path.GetPathRoot(s)
         Dim sFile As String
         ' The help PDF is expected in the startup folder.
         sFile = System.Windows.Forms.Application.StartupPath & "\AgendaPrep Help.pdf"

@@ -2,12 +2,9 @@ Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 
 	Public Sub SaveSettings()
-		Dim sApp As String
-
 		If (BugSwitch) Then modBug.Bug("frmMain.SaveSettings")
 
-		sApp = My.Application.Info.Title
-		SaveBugSettings(sApp)
+		SaveBugSettings(My.Application.Info.Title)
 
 		If (BugSwitch) Then modBug.Bug("SaveSettings: FilterAuto " & FilterAuto & " FilterReturns " & FilterReturns & " FilterSpaces " & FilterSpaces & " FilterHangingItems " & FilterHangingItems & " FilterItems " & FilterItems)
 

@@ -12,8 +12,6 @@ Partial Friend Class frmMain
 
         Dim s As String
         Dim sFormat As String
-        Dim bNewInstance As Boolean
-        Dim ai As Integer
 
         s = ""
         If lsArgs.Count > 0 Then
@@ -26,11 +24,9 @@ Partial Friend Class frmMain
             ' Only an existing TXT or RWAP file that is not already the open file is opened;
             ' anything else is ignored and the current file stays open.
             If Not (s = EditFilename) And File.Exists(s) And ((sFormat = "TXT") Or (sFormat = "RWAP")) Then
-                bNewInstance = False
                 ' Gives the user a chance to save the current file first; Cancel keeps it open and
                 ' skips the new one.
-                ai = MayCloseSaveFile()
-                If ai = MsgBoxResult.Cancel Then
+                If MayCloseSaveFile() = MsgBoxResult.Cancel Then
                     Return
                 Else
                     DoOpen(s)
@@ -102,9 +98,6 @@ Partial Friend Class frmMain
     ' if you close x button on main window, we try to shutdown.
     Private Sub frmMain_FormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        Dim i As Short
-        Dim s As String
-
         ' By now FormClosing should have saved or discarded the file, so a dirty flag here is only
         ' logged.
         If (RWChecker() >= 0) Then
@@ -131,11 +124,7 @@ Partial Friend Class frmMain
         ' Saving here instead of Sub Main because this
         '   appears to get called while Sub Main is not
         SaveSettings()
-        s = My.Application.Info.Title
-        SaveExportSettings(s)
-
-        For i = My.Application.OpenForms.Count - 1 To 1 Step -1
-        Next
+        SaveExportSettings(My.Application.Info.Title)
 
         ' Close any RW stuff
         RwRe()

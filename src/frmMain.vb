@@ -60,7 +60,7 @@ Option Explicit On
 	Public dlgCommonDialogSave As System.Windows.Forms.SaveFileDialog
 	Public dlgCommonDialogFont As System.Windows.Forms.FontDialog
 	Public dlgCommonDialogPrint As System.Windows.Forms.PrintDialog
-	Public WithEvents v As System.Windows.Forms.Label
+	Public WithEvents lblTextSize As System.Windows.Forms.Label
 	Public WithEvents Label5 As System.Windows.Forms.Label
 	Public WithEvents Label4 As System.Windows.Forms.Label
 	Public WithEvents Label2 As System.Windows.Forms.Label

@@ -265,7 +265,6 @@ Module modExport
     ''' </summary>
     Public Function ConstructExportPage(ByVal sExportPath As String, ByRef lsLines As List(Of String), Optional ByVal iImageNumber As Integer = -1) As Boolean
         Dim pBitmap As System.Drawing.Bitmap
-        Dim bOK As Boolean
 
         ' An empty path means a blank bitmap. A path that is missing, not an image type, or not a
         ' valid image fails without drawing.
@@ -299,9 +298,6 @@ Module modExport
         Else
             Bug("< ConstructExportPage FAILED")
         End If
-        bOK = ConstructExportPage
-
-        Return bOK
     End Function
 
     Public Sub SetupBitmapRes(ByRef rBitmap As Bitmap)
@@ -524,10 +520,10 @@ Module modExport
 
             ' Percent to 0-255 alpha with integer division: 50 gives 127. Opacity 0 skips the
             ' backdrop entirely.
-            Dim Color As Integer = ExportTextBackdropOpacity * 255 \ 100
+            Dim iAlpha As Integer = ExportTextBackdropOpacity * 255 \ 100
             Dim sColor As String
 
-            sColor = Color & " " & ColorToString(ExportTextBackdropColor)
+            sColor = iAlpha & " " & ColorToString(ExportTextBackdropColor)
             pColor = StringToColor(sColor)
             pPen = New Pen(pColor)
             pBackdrop = pPen.Brush
@@ -568,48 +564,27 @@ Module modExport
     End Function
 
     Public Function MakeVideoScaleFont(ByVal sFontName As String, ByVal fFontSize As Single, ByVal oFontStyle As System.Drawing.FontStyle) As System.Drawing.Font
-        Dim fScaleY As Single
-
         'dimensions are based on 480 unscaled screen height (pixels)
-        fScaleY = fFontSize * (ExportImageHeight / EXPORT_SCREEN_SCALE_SNG)
-        Dim oFont As System.Drawing.Font = New System.Drawing.Font(sFontName, fScaleY, oFontStyle)
-
-        MakeVideoScaleFont = oFont
-
+        Return New System.Drawing.Font(sFontName, fFontSize * (ExportImageHeight / EXPORT_SCREEN_SCALE_SNG), oFontStyle)
     End Function
 
     Public Function MakeVideoScaleX(ByVal fX As Single) As Single
-        Dim fScaleX As Single
-
-        fScaleX = fX * ExportImageWidth
-
-        MakeVideoScaleX = fScaleX
-
+        Return fX * ExportImageWidth
     End Function
 
     Public Function MakeVideoScaleY(ByVal fY As Single) As Single
-        Dim fScaleY As Single
-
-        fScaleY = fY * ExportImageHeight
-
-        MakeVideoScaleY = fScaleY
-
+        Return fY * ExportImageHeight
     End Function
 
     Public Function ResToString(ByVal iRes As Integer) As String
-        Dim sRes As String
-
         ' Any value other than 0 or 1 reads as "1080i"; 576i reads as "480i".
-        sRes = IIf(iRes = VIDEO_RES_480I, "480i", IIf(iRes = VIDEO_RES_720P, "720p", "1080i"))
-        ResToString = sRes
+        Return IIf(iRes = VIDEO_RES_480I, "480i", IIf(iRes = VIDEO_RES_720P, "720p", "1080i"))
 
     End Function
 
     Public Function MakeFilenameTimestamp(ByRef oDateTime As Date) As String
-        Dim sDateStamp As String
         ' 24-hour time with a space after the year, and no characters that are invalid in file
         ' names.
-        sDateStamp = Format(oDateTime, "yyyy MMdd HHmmss")
-        MakeFilenameTimestamp = sDateStamp
+        Return Format(oDateTime, "yyyy MMdd HHmmss")
     End Function
 End Module
