@@ -24,9 +24,9 @@ Module modRWCommon
     '
     Public Structure RECT
         '--- this type defines a rectangle
-        Public Left_Renamed As Integer
+        Public Left As Integer
         Public Top As Integer
-        Public Right_Renamed As Integer
+        Public Right As Integer
         Public Bottom As Integer
     End Structure
     '
@@ -400,7 +400,7 @@ Module modRWCommon
       (ByRef Number As Integer, _
        ByRef numPlaces As Integer, _
        ByRef leadingChar As String, _
-       Optional ByRef signed_Renamed As Boolean = False) _
+       Optional ByRef bSigned As Boolean = False) _
       As String
         Dim numString As String
         Dim leadString As String
@@ -411,7 +411,7 @@ Module modRWCommon
         numString = CStr(Number)
         '
         '--- pick off the sign:
-        If signed_Renamed Then
+        If bSigned Then
             If Left(numString, 1) = "-" Then
                 numString = Mid(numString, 2)
                 sign = "-"
@@ -434,7 +434,7 @@ Module modRWCommon
     End Function
 
     Public Function RepeatCharString _
-    (ByRef char_Renamed As String, ByRef times As Integer) As String
+    (ByRef sChars As String, ByRef times As Integer) As String
         '---------------------------------------------------------------------
         '--- char may be more than one character; e.g., pCRLF or "---"
         '---------------------------------------------------------------------
@@ -444,7 +444,7 @@ Module modRWCommon
         s = ""
         If times > 0 Then
             For i = 1 To times
-                s = s & char_Renamed
+                s = s & sChars
             Next i
         End If
         '
@@ -454,13 +454,13 @@ Module modRWCommon
     Public Function IsPointInRect _
       (ByVal X As Integer, ByVal Y As Integer, ByRef theRect As RECT)
         '--- point x,y in rectangle?
-        Return (X >= theRect.Left_Renamed And X < theRect.Right_Renamed And _
+        Return (X >= theRect.Left And X < theRect.Right And _
            Y >= theRect.Top And Y < theRect.Bottom)
     End Function
 
     Public Function RectToString(ByRef theRect As RECT)
-        RectToString = "" & theRect.Left_Renamed & " " & theRect.Top & " " & _
-           theRect.Right_Renamed & " " & theRect.Bottom
+        RectToString = "" & theRect.Left & " " & theRect.Top & " " & _
+           theRect.Right & " " & theRect.Bottom
     End Function
 
     Public Sub DemoVersionWarning()
@@ -504,7 +504,7 @@ Module modRWCommon
         lastPos = thisLen
         If thisLen <> 0 Then
             For i = thisLen To 1 Step -1
-                If Mid(inString, i, 1) = Chr(32) Then
+                If Mid(inString, i, 1) = pSpace Then
                     lastPos = i - 1
                 Else
                     Exit For
@@ -615,7 +615,7 @@ Module modRWCommon
     Public Function InvertColor(cNormal As Color) As Color
         '--- Inverts the given color, keeping the same alpha value.
 
-        Return Color.FromArgb(cNormal.A, colorRed - cNormal.R, colorRed - cNormal.G, colorRed - cNormal.B)
+        Return Color.FromArgb(cNormal.A, 255 - cNormal.R, 255 - cNormal.G, 255 - cNormal.B)
     End Function
 
     Public Function DoHelpBuy() As Integer
