@@ -376,15 +376,10 @@ Module ModGlobals
     End Sub
 
     Public Sub MoveMainPanel()
-        Dim RightLimit As Integer
-        Dim BottomLimit As Integer
-
         If frmMain.WindowState = FormWindowState.Minimized Then
             Exit Sub
         End If
 
-        RightLimit = My.Computer.Screen.WorkingArea.Width
-        BottomLimit = My.Computer.Screen.WorkingArea.Height
         ' Full inset keeps the whole main window vertically inside the working area, rather than
         ' just a 50-pixel strip.
         MovePanel(frmMain, MainPanelLeft, MainPanelTop, MainPanelWidth, MainPanelHeight, True)
