@@ -896,8 +896,8 @@ Friend Class frmExport
             frmMain.ctlEdit1.GetColumnLine(SelectStart, iColumn, iCurLine)
             iStartLine = iCurLine
             iEndLine = iCurLine
-            ' This walks back while ldFlagPar of EditLineData(ldFlags, line) is set, then forward from the
-            ' start, to collect the lines of the paragraph under the caret.
+            ' This walks back while ldFlagPar of EditLineData(ldFlags, line) is set, then forward
+            ' from the start, to collect the lines of the paragraph under the caret.
             For iLine = iCurLine To 0 Step -1
                 If (EditLineData(ldFlags, iLine) And ldFlagPar) Then
                     iStartLine = iLine
