@@ -116,7 +116,6 @@ Partial Friend Class frmMain
 
     Public Sub DoFileOpen()
         Dim result As Integer
-        Dim sCurDir As String
         result = MayCloseSaveFile()
         If result = MsgBoxResult.Cancel Then Exit Sub
         dlgCommonDialogOpen.Title = "Open"
@@ -124,8 +123,7 @@ Partial Friend Class frmMain
         ' file, else the folder of the last file, else the startup folder.
         If Not EditFilename.Length > 6 Then
             If Not EditLastFilename.Length > 6 Then
-                sCurDir = System.Windows.Forms.Application.StartupPath
-                dlgCommonDialogOpen.InitialDirectory = sCurDir
+                dlgCommonDialogOpen.InitialDirectory = System.Windows.Forms.Application.StartupPath
                 dlgCommonDialogOpen.FileName = ""
             Else
                 dlgCommonDialogOpen.InitialDirectory = IO.Path.GetDirectoryName(EditLastFilename)
@@ -226,12 +224,11 @@ ExitSub:
         '   000.png
         ' with optional preview text to form "000 PREVIEW.png"
         Dim sExportPath, sProject As String
-        Dim sFilename, sFilepath As String
+        Dim sFilepath As String
         Dim nCount As Integer
         Dim sPara As String
         Dim lsPara As List(Of String)
         Dim sPNGFile As String
-        Dim idx As Integer
         Dim sNewPreview As String
         Dim idxEnd As Integer
 
@@ -460,7 +457,7 @@ ExitSub:
     End Function
 
     Public Sub UpdateFilename()
-        Dim w As Graphics
+        Dim g As Graphics
 
         Dim sText As String
         Dim sLine As String
@@ -477,17 +474,17 @@ ExitSub:
             sText = "Edit File" & ": "
             sLine = IO.Path.GetFileName(EditFilename)
             Dim szHead As SizeF
-            w = Me.CreateGraphics
-            szHead = w.MeasureString(sText, _
+            g = Me.CreateGraphics
+            szHead = g.MeasureString(sText, _
                 lblFilename.Font)
             ' The filename is cut to the label width left after the "Edit File: " prefix.
             sLine = TruncateString( _
-                w, _
+                g, _
                 sLine, _
                 lblFilename.Font, _
                 lblFilename.Width - CInt(szHead.Width) _
                 , True)
-            w.Dispose()
+            g.Dispose()
             ' A trailing " *" and the Save button on mark unsaved changes.
             If EditFileDirty Then
                 SetButtonOn(bnSave, True)
