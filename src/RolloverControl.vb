@@ -672,8 +672,6 @@ Public Class RolloverControl
 
             Else
 
-                output = g.MeasureString("T", m_oFontTitleSmall)
-
                 ' Number of lines that fit: with a box height of 54, MarginY 3 and lineHeight 11,
                 ' (54 - 3) \ 11 = 4. At 0 or below, the wrap loop does not run and no text is
                 ' drawn.
@@ -758,7 +756,6 @@ Public Class RolloverControl
                 lLineHeight = lLineHeight + BTN_TEXT_LINE_HEIGHT_S_Y
 
                 For lLine = 0 To lineCount - 1
-                    Dim output3 As SizeF = g.MeasureString(sAry(lLine), m_oFontTitleSmall)
                     sngX = ulOffsetX
 
                     g.DrawString(sAry(lLine), _
