@@ -239,7 +239,7 @@ Friend Class frmExport
         FontDialog1.ShowColor = True
         ' The dialog always opens at 16 points whatever the current size. The size picked in the
         ' dialog replaces txtSlateFontSize.
-        temp_font = New Font(txtSlateFont.Text, 16.0!, StringToFontStyle(txtSlateFontStyle.Text))
+        temp_font = New Font(txtSlateFont.Text, EXPORT_FONT_SIZE_DEFAULT, StringToFontStyle(txtSlateFontStyle.Text))
         FontDialog1.Font = temp_font
 
         FontDialog1.Color = oSlateTextColor
